@@ -138,7 +138,7 @@ Partial Public Class NTSXXVMAI
     Public Overridable Sub NTSSetParam(ByRef Menu As CLE__MENU, ByVal NomeCampo As String, ByVal ChildChiamante As String, ByRef Param As CLE__CLDP)
         Try
             oMenu = Menu
-            oApp = oMenu.oApp
+            oApp = oMenu.App
             strNomeCampo = NomeCampo
             ' The control must already sit on an FRM__CHIL form, because oParent is used by
             ' InitControls and the event routing.

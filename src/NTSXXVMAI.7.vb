@@ -9,10 +9,10 @@ Imports System.IO
 #End Region
 
 Partial Public Class NTSXXVMAI
-    Inherits NTSCore.NTSUserControl
+    Inherits NTSUserControl
 
-    Public Overridable Function PosizionaACc(ByRef pnCon As NTSCore.NTSPanel, ByVal strEmail As String, ByVal strDest As String, ByVal lAltezza As Integer, ByRef lDim As Integer, ByRef lAlt As Integer, ByVal strTipoDest As String, ByVal lCount As Integer) As Boolean
-        Dim lblAppoggio As New NTSCore.NTSLabel
+    Public Overridable Function PosizionaACc(ByRef pnCon As NTSPanel, ByVal strEmail As String, ByVal strDest As String, ByVal lAltezza As Integer, ByRef lDim As Integer, ByRef lAlt As Integer, ByVal strTipoDest As String, ByVal lCount As Integer) As Boolean
+        Dim lblAppoggio As New NTSLabel
         Try
             'Aggiungo una Label.
             pnCon.Controls.Add(lblAppoggio)
@@ -168,8 +168,8 @@ Partial Public Class NTSXXVMAI
     End Sub
 
     Public Overridable Sub AggiungiAllegato()
-        Dim mypic As New NTSCore.NTSPictureBox
-        Dim lblApp As New NTSCore.NTSLabel
+        Dim mypic As New NTSPictureBox
+        Dim lblApp As New NTSLabel
         Dim oIcoAss As Icon
         Dim lTmp As Integer
         Dim strPercorso As String
@@ -263,8 +263,8 @@ Partial Public Class NTSXXVMAI
     End Function
     Public Overridable Sub AggiungiEmailAllegata()
         Dim oDtAppPicture As New DataTable
-        Dim lblApp As New NTSCore.NTSLabel
-        Dim myPic As New NTSCore.NTSPictureBox
+        Dim lblApp As New NTSLabel
+        Dim myPic As New NTSPictureBox
         Try
 
             ' Row 0 of EMAILS is the message being shown. Its server id, em_id and the attachment
@@ -383,9 +383,9 @@ Partial Public Class NTSXXVMAI
             If sender.GetType().Name = "NTSLabel" Then
                 ' A file path such as "C:\..." splits to "C", not "EMAIL", so it falls through to
                 ' AvviaFile.
-                If CType(sender, NTSCore.NTSLabel).Tag.ToString.Split(":"c)(0) = "EMAIL" Then
+                If CType(sender, NTSLabel).Tag.ToString.Split(":"c)(0) = "EMAIL" Then
                     oCallParams = New CLE__CLDP
-                    oCallParams.dPar1 = NTSCInt(CType(sender, NTSCore.NTSLabel).Tag.ToString.Split(":"c)(1))
+                    oCallParams.dPar1 = NTSCInt(CType(sender, NTSLabel).Tag.ToString.Split(":"c)(1))
                     oCallParams.bPar1 = True
                     oCallParams.bPar2 = True
                     oCallParams.bPar3 = True
@@ -395,12 +395,12 @@ Partial Public Class NTSXXVMAI
                     ' The company code is always taken from the first EMAILS row.
                     oMenu.RunChild("SytaVan", "FRMEMVMAI", oApp.Tr(Me, 128931504629843750, "Visualizza e-mail"), NTSCStr(dsVmai.Tables("EMAILS").Rows(0).Item("codditt")), "", "BNEMVMAI", oCallParams, "", False, True)
                 Else
-                    oCleVmai.AvviaFile(CType(sender, NTSCore.NTSLabel).Tag.ToString)
+                    oCleVmai.AvviaFile(CType(sender, NTSLabel).Tag.ToString)
                 End If
             ElseIf sender.GetType().Name = "NTSPictureBox" Then
-                If CType(sender, NTSCore.NTSPictureBox).Tag.ToString.Split(":"c)(0) = "EMAIL" Then
+                If CType(sender, NTSPictureBox).Tag.ToString.Split(":"c)(0) = "EMAIL" Then
                     oCallParams = New CLE__CLDP
-                    oCallParams.dPar1 = NTSCInt(CType(sender, NTSCore.NTSPictureBox).Tag.ToString.Split(":"c)(1))
+                    oCallParams.dPar1 = NTSCInt(CType(sender, NTSPictureBox).Tag.ToString.Split(":"c)(1))
                     oCallParams.bPar1 = True
                     oCallParams.bPar2 = True
                     oCallParams.bPar3 = True
@@ -409,7 +409,7 @@ Partial Public Class NTSXXVMAI
                     oCallParams.strPar2 = "S"
                     oMenu.RunChild("SytaVan", "FRMEMVMAI", oApp.Tr(Me, 129180596779218750, "Visualizza e-mail"), NTSCStr(dsVmai.Tables("EMAILS").Rows(0).Item("codditt")), "", "BNEMVMAI", oCallParams, "", False, True)
                 Else
-                    oCleVmai.AvviaFile(CType(sender, NTSCore.NTSPictureBox).Tag.ToString)
+                    oCleVmai.AvviaFile(CType(sender, NTSPictureBox).Tag.ToString)
                 End If
             End If
 
@@ -428,11 +428,11 @@ Partial Public Class NTSXXVMAI
         End Try
     End Sub
 
-    Public Property NTSMenuContextFile() As NTSCore.NTSBarSubItem
+    Public Property NTSMenuContextFile() As NTSBarSubItem
         Get
             Return mnuPopFile.NTSSubMenuItem
         End Get
-        Set(ByVal v As NTSCore.NTSBarSubItem)
+        Set(ByVal v As NTSBarSubItem)
             mnuPopFile.NTSSubMenuItem = v
             If Not (v Is Nothing) Then
                 mnuPopFile.Manager = v.Manager
@@ -459,9 +459,9 @@ Partial Public Class NTSXXVMAI
                 If sender.GetType().Name = "NTSLabel" Then
                     ' Stored before the popup opens so that the menu actions know which file was
                     ' clicked.
-                    strFilePath = CType(sender, NTSCore.NTSLabel).Tag.ToString
+                    strFilePath = CType(sender, NTSLabel).Tag.ToString
                 ElseIf sender.GetType().Name = "NTSPictureBox" Then
-                    strFilePath = CType(sender, NTSCore.NTSPictureBox).Tag.ToString
+                    strFilePath = CType(sender, NTSPictureBox).Tag.ToString
                 End If
                 NTSShowContextMenuFile()
             End If
@@ -471,11 +471,11 @@ Partial Public Class NTSXXVMAI
         End Try
     End Sub
 
-    Public Property NTSMenuContextContatti() As NTSCore.NTSBarSubItem
+    Public Property NTSMenuContextContatti() As NTSBarSubItem
         Get
             Return mnuPopContatti.NTSSubMenuItem
         End Get
-        Set(ByVal v As NTSCore.NTSBarSubItem)
+        Set(ByVal v As NTSBarSubItem)
             mnuPopContatti.NTSSubMenuItem = v
             If Not (v Is Nothing) Then
                 mnuPopContatti.Manager = v.Manager
@@ -500,7 +500,7 @@ Partial Public Class NTSXXVMAI
                 If sender.GetType().Name = "NTSLabel" Then
                     ' Only labels carry the contact index. Any other sender leaves lContatto at
                     ' its previous value.
-                    lContatto = NTSCInt(CType(sender, NTSCore.NTSLabel).Tag)
+                    lContatto = NTSCInt(CType(sender, NTSLabel).Tag)
                 End If
                 NTSShowContextMenuContatti()
             End If

@@ -8,18 +8,18 @@ Imports DevExpress.XtraEditors.Repository
 Imports SytaVan.CLN__STD
 
 Partial Public Class NTSXXVMAI
-    Inherits SOLNONEXUserControl
+    Inherits NTSUserControl
 
-    Public WithEvents SolnonexBarManager1 As SOLNONEXBarManager
+    Public WithEvents SolnonexBarManager1 As NTSBarManager
 
 #Region "Definizioni"
 
-    Public Property SOLNONEXMenuContextRiferimenti() As SOLNONEXBarSubItem
+    Public Property NTSMenuContextRiferimenti() As NTSBarSubItem
         Get
-            Return mnuPopRiferimenti.SOLNONEXSubMenuItem
+            Return mnuPopRiferimenti.NTSSubMenuItem
         End Get
-        Set(ByVal Value As SOLNONEXBarSubItem)
-            mnuPopRiferimenti.SOLNONEXSubMenuItem = Value
+        Set(ByVal Value As NTSBarSubItem)
+            mnuPopRiferimenti.NTSSubMenuItem = Value
             If Not Value Is Nothing Then
                 ' The popup has to use the same bar manager as the sub item. Clearing the sub item
                 ' clears the manager.
@@ -29,12 +29,12 @@ Partial Public Class NTSXXVMAI
             End If
             ' A default name is given only when none is set.
             If mnuPopRiferimenti.Name = "" Then
-                mnuPopRiferimenti.Name = "SOLNONEXContextMenuRiferimenti"
+                mnuPopRiferimenti.Name = "NTSContextMenuRiferimenti"
             End If
         End Set
     End Property
 
-    Public Sub SOLNONEXShowContextMenuRiferimenti()
+    Public Sub NTSShowContextMenuRiferimenti()
         If Not mnuPopRiferimenti Is Nothing Then mnuPopRiferimenti.ShowPopup(Cursor.Position)
     End Sub
 
@@ -45,12 +45,12 @@ Partial Public Class NTSXXVMAI
     Public Overridable Sub Riferimenti_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                If sender.GetType.Name = "SOLNONEXLabel" Then
+                If sender.GetType.Name = "NTSLabel" Then
                     ' The label's Tag holds the contact id used by the menu actions. A right click
                     ' on any other control keeps the previous lContatto.
-                    lContatto = NTSCInt(CType(sender, SOLNONEXLabel).Tag)
+                    lContatto = NTSCInt(CType(sender, NTSLabel).Tag)
                 End If
-                SOLNONEXShowContextMenuRiferimenti()
+                NTSShowContextMenuRiferimenti()
             End If
         Catch ex As Exception
             GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -58,15 +58,15 @@ Partial Public Class NTSXXVMAI
     End Sub
 
 
-    Public Overridable Sub SolnonexBarManager1_HighlightedLinkChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.HighlightedLinkChangedEventArgs) Handles SolnonexBarManager1.HighlightedLinkChanged
+    Public Overridable Sub SolnonexBarManager1_HighlightedLinkChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.HighlightedLinkChangedEventArgs) Handles NtsBarManager1.HighlightedLinkChanged
         Try
             ' The previous hint is hidden first, so at most one hint shows. A link with an empty
             ' hint shows none.
-            SolnonexBarManager1.GetToolTipController.HideHint()
+            NtsBarManager1.GetToolTipController.HideHint()
 
             If Not e.Link Is Nothing Then
                 If e.Link.Item.Hint.Length > 0 Then
-                    SolnonexBarManager1.GetToolTipController.ShowHint(e.Link.Item.Hint)
+                    NtsBarManager1.GetToolTipController.ShowHint(e.Link.Item.Hint)
                 End If
             End If
         Catch ex As Exception
@@ -88,7 +88,7 @@ Partial Public Class NTSXXVMAI
             ' Both separators are accepted, so the last element is the bare file name. For
             ' "C:\tmp\a.b.pdf" it is "a.b.pdf".
             paths = strFilePath.Split(New [Char]() {"\"c, "/"c})
-            sfdAllegato = New SOLNONEXSaveFileDialog
+            sfdAllegato = New NTSSaveFileDialog
 
             sfdAllegato.FileName = paths(paths.Length - 1)
             sfdAllegato.Tag = sfdAllegato.FileName
@@ -134,7 +134,7 @@ Partial Public Class NTSXXVMAI
             oParam.dPar1 = lIdEmail
             oParam.dPar2 = lContatto
 
-            oFrm = CType(SOLNONEXNewFormModal("FRMXXMOCO"), FRMXXMOCO)
+            oFrm = CType(NTSNewFormModal("FRMXXMOCO"), FRMXXMOCO)
             ' If Init fails the form is not shown, but Finally still disposes it.
             If oFrm.Init(oMenu, oParam, strDitta, Nothing) = False Then
                 Exit Sub

@@ -2,7 +2,7 @@ Imports System.Data
 Imports SytaVan.CLN__STD
 
 Partial Public Class NTSXXVMAI
-    Inherits SytaVan.SOLNONEXUserControl
+    Inherits SytaVan.NTSUserControl
 
 #Region "Contratto - Offerta - Ordine"
     Public Overridable Sub cbEm_tipork_SelectedValueChanged(sender As Object, e As System.EventArgs) Handles cbEm_tipork.SelectedValueChanged
@@ -52,11 +52,11 @@ Partial Public Class NTSXXVMAI
                     pnDocu.Visible = True
                     pnCS.Visible = False
 
-                    ' Exactly one of numord, vers and numrata gets SOLNONEXForzaVisZoom, depending
+                    ' Exactly one of numord, vers and numrata gets NTSForzaVisZoom, depending
                     ' on the document type: numord here, vers for "!", numrata for "@".
-                    edEm_numord.SOLNONEXForzaVisZoom = True
-                    edEm_vers.SOLNONEXForzaVisZoom = False
-                    edEm_numrata.SOLNONEXForzaVisZoom = False
+                    edEm_numord.NTSForzaVisZoom = True
+                    edEm_vers.NTSForzaVisZoom = False
+                    edEm_numrata.NTSForzaVisZoom = False
 
                     Exit Sub
                 Case "#", "$", "H", "O", "Q", "R", "V", "X", "Y"
@@ -90,9 +90,9 @@ Partial Public Class NTSXXVMAI
                     pnDocu.Visible = True
                     pnCS.Visible = False
 
-                    edEm_numord.SOLNONEXForzaVisZoom = True
-                    edEm_vers.SOLNONEXForzaVisZoom = False
-                    edEm_numrata.SOLNONEXForzaVisZoom = False
+                    edEm_numord.NTSForzaVisZoom = True
+                    edEm_vers.NTSForzaVisZoom = False
+                    edEm_numrata.NTSForzaVisZoom = False
                     Exit Sub
                 Case "!" '*Versioni
                     If tlbMain.Visible Then
@@ -125,9 +125,9 @@ Partial Public Class NTSXXVMAI
                     pnDocu.Visible = True
                     pnCS.Visible = False
 
-                    edEm_numord.SOLNONEXForzaVisZoom = False
-                    edEm_vers.SOLNONEXForzaVisZoom = True
-                    edEm_numrata.SOLNONEXForzaVisZoom = False
+                    edEm_numord.NTSForzaVisZoom = False
+                    edEm_vers.NTSForzaVisZoom = True
+                    edEm_numrata.NTSForzaVisZoom = False
 
                     Exit Sub
                 Case "@" '*Ordini
@@ -161,16 +161,16 @@ Partial Public Class NTSXXVMAI
                     pnDocu.Visible = True
                     pnCS.Visible = True
 
-                    edEm_numord.SOLNONEXForzaVisZoom = False
-                    edEm_vers.SOLNONEXForzaVisZoom = False
-                    edEm_numrata.SOLNONEXForzaVisZoom = True
+                    edEm_numord.NTSForzaVisZoom = False
+                    edEm_vers.NTSForzaVisZoom = False
+                    edEm_numrata.NTSForzaVisZoom = True
 
                     ' "@" and "§" share edEm_numcontr. Each of them resets its label and
-                    ' parameters ("Conto" with SOLNONEXSetParamTabe and 4, "Contratto" with
-                    ' SOLNONEXSetParam and "0"), so switching between the two types reconfigures the
+                    ' parameters ("Conto" with NTSSetParamTabe and 4, "Contratto" with
+                    ' NTSSetParam and "0"), so switching between the two types reconfigures the
                     ' same editor.
                     lbXx_numcontr.Text = oApp.Tr(Me, 129048511648856347, "Conto")
-                    edEm_numcontr.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129048511686357307, "Conto"), 4)
+                    edEm_numcontr.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129048511686357307, "Conto"), 4)
 
                     Exit Sub
                 ' "-" only disables the editors and hides pnCS. It does not hide the document
@@ -189,9 +189,9 @@ Partial Public Class NTSXXVMAI
 
                     lbXx_numcontr.Visible = True
 
-                    edEm_numord.SOLNONEXForzaVisZoom = False
-                    edEm_vers.SOLNONEXForzaVisZoom = False
-                    edEm_numrata.SOLNONEXForzaVisZoom = False
+                    edEm_numord.NTSForzaVisZoom = False
+                    edEm_vers.NTSForzaVisZoom = False
+                    edEm_numrata.NTSForzaVisZoom = False
 
                     Exit Sub
                 Case "§"
@@ -227,7 +227,7 @@ Partial Public Class NTSXXVMAI
                     pnCS.Visible = True
 
                     lbXx_numcontr.Text = oApp.Tr(Me, 129048511666356795, "Contratto")
-                    edEm_numcontr.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129048511677607083, "Contratto"), "0")
+                    edEm_numcontr.NTSSetParam(oMenu, oApp.Tr(Me, 129048511677607083, "Contratto"), "0")
 
                     Exit Sub
                 Case "*"
@@ -273,6 +273,35 @@ Partial Public Class NTSXXVMAI
     End Sub
 
 
+    Public Overridable Sub cbCodditt_SelectedValueChanged(sender As Object, e As System.EventArgs) Handles cbCodditt.SelectedValueChanged
+        Try
+            ' The chosen company becomes the one the viewer and its entity work in.
+            strDitta = NTSCStr(cbCodditt.SelectedValue)
+            oCleVmai.strDittaCorrente = strDitta
+        Catch ex As Exception
+            Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
+    Public Overridable Sub edEm_serie_Validated(sender As Object, e As System.EventArgs) Handles edEm_serie.Validated
+        Try
+            If bSaltaEventi Then Exit Sub
+            ' The validated series is written to the e-mail's row at once.
+            edEm_serie.NTSTextDB = edEm_serie.Text
+        Catch ex As Exception
+            Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
+    Public Overridable Sub File_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+        Try
+            ' An attachment shows the hand cursor: a double-click opens it, a right click offers its menu.
+            CType(sender, Control).Cursor = Cursors.Hand
+        Catch ex As Exception
+            Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
     Public Overridable Sub tmLetta_Tick(sender As Object, e As System.EventArgs) Handles tmLetta.Tick
         Try
             ' Stops the timer first so it fires only once. bLetta becomes True only after one full
@@ -289,7 +318,7 @@ Partial Public Class NTSXXVMAI
         Dim Cl As New CLE__CLDP
         Dim strErrore As String
         Try
-            Frm = SOLNONEXNewFormModal("FRMXXCOCO")
+            Frm = NTSNewFormModal("FRMXXCOCO")
             ' dPar1 carries the e-mail id to the references form.
             Cl.dPar1 = lIdEmail
             ' If Init fails the method exits, but the Finally block still disposes the form.
@@ -392,7 +421,7 @@ Partial Public Class NTSXXVMAI
     ''' height used for wrapping.
     ''' </summary>
     Public Overridable Function PosizionaFitt(ByVal strEmail As String, ByVal strDest As String, ByVal lAltezza As Integer, ByRef lDim As Integer, ByRef lAlt As Integer, ByVal strTipoDest As String, ByVal lCount As Integer) As Boolean
-        Dim lDest As New SOLNONEXLabel
+        Dim lDest As New NTSLabel
         Dim strErrore As String
         Try
             ' The label is added to the panel before AutoSize and Text are set, so its Width

@@ -1,0 +1,29 @@
+Imports Xunit
+
+Public Class ApriTest
+    <Fact>
+    Public Sub ApreEmailConDestinatariCorpoEAllegati()
+        Using env As New Ambiente
+            Dim frm As FRMEMVMAI = env.Apri(1)
+            Dim v As NTSXXVMAI = frm.ctlVmai
+            Assert.True(v.pnTutto.Visible)
+            Assert.Equal("Rossi Forniture", v.lbEm_nomemitt.Text)
+            Assert.Equal({"Anna Operatrice ", "Verdi Lead"}, Ambiente.Testi(v.pnA))
+            Assert.Equal({"Carla Copia"}, Ambiente.Testi(v.pnCc))
+            Assert.Equal("Offerta di dicembre", v.lbEm_oggetto.Text)
+            Assert.StartsWith("01/12/2026", v.lbEm_dtorsent.Text)
+            Assert.Equal("Testo della mail", v.wbEmail.Text)
+            Assert.Contains("doc.txt (3 KB)", Ambiente.Testi(v.pnAllegati))
+            Assert.Empty(env.oApp.Messaggi)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmailInesistenteDaIlMessaggioEChiude()
+        Using env As New Ambiente
+            Dim frm As FRMEMVMAI = env.Apri(99)
+            Assert.Equal({"Non sono presenti e-mail da visualizzare"}, env.oApp.Messaggi)
+            Assert.False(frm.Visible)
+        End Using
+    End Sub
+End Class
