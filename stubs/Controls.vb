@@ -122,7 +122,7 @@ Namespace SytaVan
             Set(value As String)
                 Text = value
                 Dim b As Binding = DataBindings("Text")
-                If b IsNot Nothing Then b.WriteValue()
+                If b IsNot Nothing AndAlso FRM__CHIL.Modificato(Me) Then b.WriteValue()
             End Set
         End Property
 
@@ -135,6 +135,16 @@ Namespace SytaVan
 
         Public Sub NTSSetParamZoom(zoomName As String)
             NTSZoomName = zoomName
+        End Sub
+
+        ''' <summary>On validation an edited value is written to the bound column; an unchanged one leaves the row as it is.</summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            If FRM__CHIL.Modificato(Me) Then
+                For Each b As Binding In DataBindings
+                    b.WriteValue()
+                Next
+            End If
+            MyBase.OnValidating(e)
         End Sub
 
         Protected Overrides Sub OnEnter(e As EventArgs)

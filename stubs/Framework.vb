@@ -445,7 +445,7 @@ Namespace SytaVan
                 Dim strCol As String = b.NTSDbField.Substring(b.NTSDbField.IndexOf("."c) + 1)
                 c.DataBindings.Clear()
                 c.DataBindings.Add(New Binding(b.NTSBindProperty, bs, strCol, True,
-                                               If(TypeOf c Is ComboBox, DataSourceUpdateMode.OnPropertyChanged, DataSourceUpdateMode.OnValidation)))
+                                               If(TypeOf c Is ComboBox, DataSourceUpdateMode.OnPropertyChanged, DataSourceUpdateMode.Never)))
             Next
         End Sub
 
@@ -501,11 +501,21 @@ Namespace SytaVan
             While TypeOf ctl Is ContainerControl AndAlso CType(ctl, ContainerControl).ActiveControl IsNot Nothing
                 ctl = CType(ctl, ContainerControl).ActiveControl
             End While
-            If ctl Is Me Then Return
+            If ctl Is Me OrElse Not Modificato(ctl) Then Return
             Dim e As New System.ComponentModel.CancelEventArgs
             GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {e})
             If Not e.Cancel Then GetType(Control).GetMethod("OnValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
         End Sub
+
+        ''' <summary>True when a bound control shows a value its column does not hold yet.</summary>
+        Public Shared Function Modificato(ctl As Control) As Boolean
+            For Each b As Binding In ctl.DataBindings
+                Dim drv As DataRowView = TryCast(b.BindingManagerBase?.Current, DataRowView)
+                If drv Is Nothing Then Continue For
+                If NTSCStr(drv(b.BindingMemberInfo.BindingField)) <> NTSCStr(CallByName(ctl, b.PropertyName, CallType.Get)) Then Return True
+            Next
+            Return False
+        End Function
 
         ''' <summary>Takes the editors of the form under the field rules.</summary>
         Public Sub GctlSetRoules()
