@@ -16,6 +16,8 @@ Public Module Program
         Dim oApp As New CLE__APP With {.DbFile = Path.GetFullPath(args(0))}
         oApp.Dir = Path.GetDirectoryName(oApp.DbFile)
         oApp.RptDir = oApp.Dir & "\Rpt"
+        ' The company the user works in: the first of the database.
+        oApp.Ditta = NTSCStr(oApp.Query("SELECT codditt FROM TABDITT ORDER BY codditt LIMIT 1").Rows.Cast(Of DataRow)().Select(Function(r) r(0)).FirstOrDefault())
         Application.Run(ApriVisualizzatore(New CLE__MENU(oApp), CInt(args(1))))
     End Sub
 

@@ -478,7 +478,7 @@ Namespace SytaVan
             NTSZOOM.ZoomStrIn(If(ed.NTSZoomName <> "", ed.NTSZoomName, CStr(ed.NTSTabe)), DittaCorrente, New CLE__PATB With {.strFastZoom = ed.Text})
             If NTSZOOM.strIn = ed.Text Then Return
             ed.NTSTextDB = NTSZOOM.strIn
-            Validate()
+            Convalida(ed)
         End Sub
 
         Public Sub NTSProcessStart(strFile As String, strArgs As String)
@@ -502,6 +502,11 @@ Namespace SytaVan
                 ctl = CType(ctl, ContainerControl).ActiveControl
             End While
             If ctl Is Me OrElse Not Modificato(ctl) Then Return
+            Convalida(ctl)
+        End Sub
+
+        ''' <summary>Raises Validating and, unless cancelled, Validated on the control.</summary>
+        Public Shared Sub Convalida(ctl As Control)
             Dim e As New System.ComponentModel.CancelEventArgs
             GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {e})
             If Not e.Cancel Then GetType(Control).GetMethod("OnValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})

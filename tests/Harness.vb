@@ -47,7 +47,7 @@ Public Class Ambiente
         Directory.CreateDirectory(Dir)
         DbFile = Path.Combine(Dir, "vmai.db")
         Sql(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
-        oApp = New TestApp With {.DbFile = DbFile, .Dir = Dir, .RptDir = Dir & "\Rpt", .ErrorLogFile = Path.Combine(Dir, "errori.log")}
+        oApp = New TestApp With {.DbFile = DbFile, .Dir = Dir, .RptDir = Dir & "\Rpt", .Ditta = "01", .ErrorLogFile = Path.Combine(Dir, "errori.log")}
         oMenu = New CLE__MENU(oApp)
         Sql("INSERT INTO TABDITT VALUES ('01', 'Prima'), ('02', 'Seconda')")
         Sql("INSERT INTO EMAILDIR VALUES ('01', 'srv', 'Posta in arrivo', ''), ('01', 'srv', 'Cestino', 'C'), ('01', 'srv', 'Posta in uscita', 'U')")
