@@ -14,6 +14,10 @@ Public Class AllegatiContattiTest
             Dim lb As NTSLabel = Etichetta(v, "doc.txt")
             v.Allegato_DoubleClick(lb, EventArgs.Empty)
             Assert.Equal({lb.Tag.ToString()}, env.oApp.Avviati)
+            env.oApp.NessunProgramma = True
+            v.Allegato_DoubleClick(lb, EventArgs.Empty)
+            Assert.Equal({"Al file non è associata nessuna applicazione in grado di aprirlo."}, env.oApp.Messaggi)
+            env.oApp.Messaggi.Clear()
             Dim strCopia As String = Path.Combine(env.Dir, "copia.txt")
             NTSSaveFileDialog.Answer = Function(d)
                                            d.FileName = strCopia

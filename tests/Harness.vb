@@ -11,6 +11,8 @@ Public Class TestApp
     Public ReadOnly Risposte As New Queue(Of DialogResult)
     Public ReadOnly Avviati As New List(Of String)
     Public Zoom As Func(Of DataTable, Integer) = Function(dt) -1
+    ''' <summary>When set, files have no program to open them.</summary>
+    Public NessunProgramma As Boolean
 
     Public Overrides Sub MsgBoxErr(strMsg As String)
         Messaggi.Add(strMsg)
@@ -27,6 +29,7 @@ Public Class TestApp
         Return If(Risposte.Count > 0, Risposte.Dequeue(), DialogResult.Cancel)
     End Function
     Public Overrides Sub ProcessStart(strFile As String, strArgs As String)
+        If NessunProgramma Then Throw New ComponentModel.Win32Exception(1155)
         Avviati.Add(strFile)
     End Sub
     Public Overrides Function ZoomScegli(strTitolo As String, dt As DataTable, lPreselect As Integer) As Integer
