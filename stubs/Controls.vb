@@ -369,7 +369,7 @@ Namespace SytaVan
         End Sub
     End Class
 
-    ''' <summary>A grid column: each NTSSetParam form sets its caption; a combo column shows its codes' labels.</summary>
+    ''' <summary>A grid column: each NTSSetParam form sets its caption (and the zoom table where it has one).</summary>
     Public Class NTSGridColumn
         Inherits DevExpress.XtraGrid.Columns.GridColumn
         Public Property NTSTabe As Integer
