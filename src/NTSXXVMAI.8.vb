@@ -277,9 +277,9 @@ Partial Public Class NTSXXVMAI
                     End If
                 Next
                 If Not bContFind Then
-                    For lIndice = 0 To Me.pnCc.Controls.Count - 1
-                        If NTSCInt(Me.pnCc.Controls(lIndice).Tag) = lContatto Then
-                            oParam.strPar3 = ttLabel.GetToolTip(Me.pnCc.Controls(lIndice))
+                    For lIndice = 0 To Me.pnCcn.Controls.Count - 1
+                        If NTSCInt(Me.pnCcn.Controls(lIndice).Tag) = lContatto Then
+                            oParam.strPar3 = ttLabel.GetToolTip(Me.pnCcn.Controls(lIndice))
                             Exit For
                         End If
                     Next

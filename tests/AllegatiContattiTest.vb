@@ -80,6 +80,7 @@ Public Class AllegatiContattiTest
     <Fact>
     Public Sub ContattoApreContoOLeadOLoDice()
         Using env As New Ambiente
+            env.Destinatario(1, 4, "nascosto@altro.it", "", "D", "X", 0, 0, "")
             Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
             v.lContatto = -1
             v.tlbApriConto.PerformClick()
@@ -87,10 +88,13 @@ Public Class AllegatiContattiTest
             v.lContatto = 2
             v.tlbApriLead.PerformClick()
             v.tlbInviaAContatto.PerformClick()
+            v.lContatto = 4
+            v.tlbInviaAContatto.PerformClick()
             Assert.Equal({"Anagrafica clienti\fornitori: BS__CLIE.CLS__CLIE non è in questo modulo. Chiave: APRI;F;1001",
                           "Il contatto non è collegato a nessun lead",
                           "Anagrafica Lead: SytaVan.FRMCRLEAD non è in questo modulo. Chiave: APRI;7",
-                          "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=verdi@lead.it"}, env.oApp.Messaggi)
+                          "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=verdi@lead.it",
+                          "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=nascosto@altro.it"}, env.oApp.Messaggi)
         End Using
     End Sub
 
