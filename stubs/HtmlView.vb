@@ -73,6 +73,15 @@ Namespace SytaVan
             Return Net.WebUtility.HtmlDecode(s).Trim()
         End Function
 
+        ''' <summary>Anchored on every side, the page keeps the same margin on every side of its parent.</summary>
+        Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
+            If Parent IsNot Nothing AndAlso Dock = DockStyle.None AndAlso Anchor = (AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right) Then
+                width = Math.Max(0, Parent.ClientSize.Width - 2 * x)
+                height = Math.Max(0, Parent.ClientSize.Height - 2 * y)
+            End If
+            MyBase.SetBoundsCore(x, y, width, height, specified)
+        End Sub
+
         ''' <summary>Handles a key as if typed in the page (used by NTSSendKeys).</summary>
         Public Sub ProcessKeys(keyData As Keys)
             OnKeyDown(New KeyEventArgs(keyData))
