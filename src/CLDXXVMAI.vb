@@ -1,5 +1,3 @@
-Imports Mono.Data.Sqlite
-
 ''' <summary>
 ''' Data access of the e-mail viewer: every read and write of CLEXXVMAI on the database. Values go as
 ''' parameters @p0, @p1, ...
@@ -16,12 +14,7 @@ Public Class CLDXXVMAI
     End Function
 
     Public Function Esegui(ByVal strSql As String, ByVal ParamArray values() As Object) As Integer
-        Using c As SqliteConnection = oApp.OpenDb(), cmd As New SqliteCommand(strSql, c)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Return cmd.ExecuteNonQuery()
-        End Using
+        Return oApp.Esegui(strSql, values)
     End Function
 
     ''' <summary>Fills EMAILS (with the xx_ descriptions), EMAILDES and EMAILALL of one e-mail.</summary>

@@ -1,6 +1,6 @@
 Partial Public Class CLEXXVMAI
 
-    ''' <summary>The due dates (table SESC) of the account, due-date, payment and bank ranges (bank 0: any), with their xx_ descriptions.</summary>
+    ''' <summary>The due dates (table SESC) of the account, due-date, payment and bank ranges, with their xx_ descriptions; a payment range up to 0 or bank 0 means any.</summary>
     Public Function ZoomSesc(ByVal lContoDa As Integer, ByVal lContoA As Integer, ByVal strDataDa As String, ByVal strDataA As String,
                              ByVal lPagaDa As Integer, ByVal lPagaA As Integer, ByVal lBanca As Integer, ByVal strDitta As String) As DataSet
         Dim ds As New DataSet

@@ -153,16 +153,26 @@ Namespace SytaVan
 
         ''' <summary>Reads a query into a table; values go as parameters @p0, @p1, ...</summary>
         Public Function Query(strSql As String, ParamArray values() As Object) As DataTable
-            Using c As SqliteConnection = OpenDb(), cmd As New SqliteCommand(strSql, c)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
+            Using c As SqliteConnection = OpenDb(), da As New SqliteDataAdapter(Comando(c, strSql, values))
                 Dim dt As New DataTable
-                Using da As New SqliteDataAdapter(cmd)
-                    da.Fill(dt)
-                End Using
+                da.Fill(dt)
                 Return dt
             End Using
+        End Function
+
+        ''' <summary>Runs a statement, values as in Query; returns the rows it touched.</summary>
+        Public Function Esegui(strSql As String, ParamArray values() As Object) As Integer
+            Using c As SqliteConnection = OpenDb(), cmd As SqliteCommand = Comando(c, strSql, values)
+                Return cmd.ExecuteNonQuery()
+            End Using
+        End Function
+
+        Private Shared Function Comando(c As SqliteConnection, strSql As String, values() As Object) As SqliteCommand
+            Dim cmd As New SqliteCommand(strSql, c)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Return cmd
         End Function
 
         Public Function Tr(obj As Object, lId As Long, strText As String) As String

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Mono.Data.Sqlite
 Imports Xunit
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -49,9 +48,9 @@ Public Class Ambiente
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         Directory.CreateDirectory(Dir)
         DbFile = Path.Combine(Dir, "vmai.db")
-        Sql(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
         oApp = New TestApp With {.DbFile = DbFile, .Dir = Dir, .RptDir = Dir & "\Rpt", .Ditta = "01", .ErrorLogFile = Path.Combine(Dir, "errori.log")}
         oMenu = New CLE__MENU(oApp)
+        Sql(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
         Sql("INSERT INTO TABDITT VALUES ('01', 'Prima'), ('02', 'Seconda')")
         Sql("INSERT INTO EMAILDIR VALUES ('01', 'srv', 'Posta in arrivo', ''), ('01', 'srv', 'Cestino', 'C'), ('01', 'srv', 'Posta in uscita', 'U')")
         Sql("INSERT INTO ANAGRA VALUES ('01', 1001, 'Rossi Forniture', 'F'), ('01', 1002, 'Bianchi Clienti', 'C')")
@@ -66,13 +65,7 @@ Public Class Ambiente
     End Sub
 
     Public Sub Sql(strSql As String, ParamArray values() As Object)
-        Using c As New SqliteConnection("Data Source=" & DbFile), cmd As New SqliteCommand(strSql, c)
-            c.Open()
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
+        oApp.Esegui(strSql, values)
     End Sub
 
     Public Function Valore(strSql As String, ParamArray values() As Object) As Object
