@@ -223,7 +223,7 @@ Public Class FRMXXPRIN
                 strCodCC = strCodCC.Substring(0, strCodCC.Length - 2)
                 strTesta = strTesta & "<tr><td><b>" & oApp.Tr(Me, 129064640715978587, "Cc:") & "</b></td><td>" & strCodCC & "</td></tr>"
             End If
-            strTesta = strTesta & "<tr><td><b>" & oApp.Tr(Me, 129064595704401250, "Inviato:") & "</b></td><td>" & System.Net.WebUtility.HtmlEncode(NTSCStr(drEmail("em_dtorrec"))) & "</td></tr>" _
+            strTesta = strTesta & "<tr><td><b>" & oApp.Tr(Me, 129064595704401250, "Inviato:") & "</b></td><td>" & System.Net.WebUtility.HtmlEncode(NTSCStr(drEmail("em_dtorsent"))) & "</td></tr>" _
                         & "<tr><td><b>" & oApp.Tr(Me, 129064595527023938, "Oggetto:") & "</b></td><td>" & System.Net.WebUtility.HtmlEncode(NTSCStr(drEmail("em_oggetto"))) & "</td></tr>"
 
             ' "-" and " " mean no linked document. A code not listed below still prints the

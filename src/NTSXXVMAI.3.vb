@@ -26,6 +26,7 @@ Partial Public Class NTSXXVMAI
     Private lAltezza As Integer = 15
     Private strNomeFile As String = ""
     Private bAllegatoPresente As Boolean = False
+    Private bAllegatiCreati As Boolean = False
     Private lAltezzaThread As Integer = 0
     Private bError As Boolean = False
     Private bShow As Boolean = False
@@ -209,6 +210,7 @@ Partial Public Class NTSXXVMAI
             NTSMenuContextRiferimenti = tlbGestRiferimenti
 
             AddHandler lbEm_nomemitt.MouseClick, AddressOf Contatti_MouseClick
+            AddHandler lbEm_nomemitt.DoubleClick, AddressOf Contatto_DoubleClick
 
             'SE IL DB NON LO ABILITA DISABILITA LE ASSOCIAZIONI
             If (oMenu.ModuliExtDittaDitt(strDitta) And 32) = 0 Then

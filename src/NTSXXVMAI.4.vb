@@ -54,6 +54,8 @@ Partial Public Class NTSXXVMAI
             Else
                 If oCleVmai.ImpostaLetta("N") Then
                     lbNoLetta.Visible = True
+                    tmLetta.Stop()
+                    bLetta = False
                 End If
             End If
         Catch ex As Exception
@@ -128,6 +130,8 @@ Partial Public Class NTSXXVMAI
         Dim GestPai As FRMXXSEDO = Nothing
         Dim frmSESC As FRMXXSESC = Nothing
         Dim oCliePatb As New CLE__PATB
+        ' The pickers get their own parameters; the viewer's oCallParams is left untouched.
+        Dim oCallParams As CLE__CLDP
 
         Try
 
@@ -139,8 +143,6 @@ Partial Public Class NTSXXVMAI
                 Select Case cbEm_tipork.SelectedValue
                     Case "!"
                         GestDoc = NTSNewFormModal("FRMXXSEOF")
-                        ' This replaces the public oCallParams field, so callers holding the old
-                        ' instance no longer see what this dialog returns.
                         oCallParams = New CLE__CLDP
                         GestDoc.Init(oMenu, oCallParams, NTSCStr(dsVmai.Tables("EMAILS").Rows(0)("codditt")), Nothing)
                         GestDoc.InitEntity(oCleVmai)
@@ -350,6 +352,7 @@ Partial Public Class NTSXXVMAI
     Public Overridable Sub tlbStampa_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles _
             tlbStampa.ItemClick
         Dim stampa As FRMXXPRIN = Nothing
+        Dim oCallParams As CLE__CLDP
         Try
 
             ' Printing exits quietly when there is no dataset, no EMAILS table or no current row.

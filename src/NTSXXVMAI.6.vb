@@ -40,6 +40,8 @@ Partial Public Class NTSXXVMAI
             tlbEncoding.Visible = True
 
             dcVmai = New BindingSource()
+            ' The read interval of the message being left ends here; the new one gets its own.
+            tmLetta.Stop()
             ' Marks the previously shown message as read before Apri loads lIdEmail, so the flag
             ' applies to the message being left.
             If bLetta Then
@@ -85,6 +87,7 @@ Partial Public Class NTSXXVMAI
             End If
             ' Stops any pending navigation before the new document stream replaces it.
             wbEmail.Stop()
+            bAllegatiCreati = False
             wbEmail.DocumentStream = msData
 
             dcVmai.DataSource = dsVmai.Tables("EMAILS")
@@ -187,8 +190,8 @@ Partial Public Class NTSXXVMAI
             End If
 
             ' Meeting replies (I, A, R) show the event panel and lock every link field; A shows
-            ' the confirmation label, R the refusal label. Case Else does not re-enable those
-            ' fields.
+            ' the confirmation label, R the refusal label. Case Else gives back the fields that
+            ' the viewer's mode and the document type enable.
             Select Case CLN__STD.NTSCStr(dsVmai.Tables("EMAILS").Rows(0).Item("em_meeting"))
 
                 Case "I"
@@ -243,7 +246,12 @@ Partial Public Class NTSXXVMAI
                     pnEvento.Visible = False
                     lbSiConferma.Visible = False
                     lbNoConferma.Visible = False
-
+                    If oCallParams.bPar1 And oCallParams.strPar2 <> "S" Then
+                        edEm_codcrac.Enabled = True
+                        cbEm_tipork.Enabled = True
+                        edEm_codoppo.Enabled = True
+                        cbEm_tipork_SelectedValueChanged(cbEm_tipork, Nothing)
+                    End If
 
             End Select
 
@@ -477,8 +485,8 @@ Partial Public Class NTSXXVMAI
                 pnInfo.Height -= 22
             End If
 
-            ' Drops one trailing character from the last entry in pnA, and below in pnCc; pnCcn
-            ' and pnFitt are left as built.
+            ' Drops one trailing character from the last entry in pnA, and below in pnCc and
+            ' pnCcn; pnFitt is left as built.
             If pnA.Controls.Count - 1 > -1 Then
                 pnA.Controls(pnA.Controls.Count - 1).Text = pnA.Controls(pnA.Controls.Count - 1).Text.Substring(0, pnA.Controls(pnA.Controls.Count - 1).Text.Length - 1)
 
@@ -486,6 +494,10 @@ Partial Public Class NTSXXVMAI
 
             If pnCc.Controls.Count - 1 > -1 Then
                 pnCc.Controls(pnCc.Controls.Count - 1).Text = pnCc.Controls(pnCc.Controls.Count - 1).Text.Substring(0, pnCc.Controls(pnCc.Controls.Count - 1).Text.Length - 1)
+            End If
+
+            If pnCcn.Controls.Count - 1 > -1 Then
+                pnCcn.Controls(pnCcn.Controls.Count - 1).Text = pnCcn.Controls(pnCcn.Controls.Count - 1).Text.Substring(0, pnCcn.Controls(pnCcn.Controls.Count - 1).Text.Length - 1)
             End If
 
             Return True

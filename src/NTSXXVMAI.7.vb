@@ -59,6 +59,7 @@ Partial Public Class NTSXXVMAI
             If pnCon.Name <> "pnFitt" Then
                 ttLabel.SetToolTip(lblAppoggio, strEmail)
                 AddHandler lblAppoggio.MouseClick, AddressOf Contatti_MouseClick
+                AddHandler lblAppoggio.DoubleClick, AddressOf Contatto_DoubleClick
             Else
                 AddHandler lblAppoggio.MouseClick, AddressOf Riferimenti_MouseClick
             End If
@@ -301,7 +302,7 @@ Partial Public Class NTSXXVMAI
             myPic.Left = lDimAll
             pnAllegati.Controls.Add(lblApp)
             lblApp.Text = NTSCStr(oDtAppPicture.Rows(0)("em_oggetto"))
-            If lblApp.Text = "" Then lblApp.Text = oApp.Tr(Me, 130554420233782807, "(Nessun oggetto")
+            If lblApp.Text = "" Then lblApp.Text = oApp.Tr(Me, 130554420233782807, "(Nessun oggetto)")
             lblApp.AutoSize = True
             If lDimAll + lblApp.Width + 20 > pnAllegati.Width Then
                 lDimAll = 0
@@ -379,6 +380,7 @@ Partial Public Class NTSXXVMAI
     End Sub
 
     Public Overridable Sub Allegato_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim oCallParams As CLE__CLDP
         Try
             If sender.GetType().Name = "NTSLabel" Then
                 ' A file path such as "C:\..." splits to "C", not "EMAIL", so it falls through to
@@ -421,6 +423,7 @@ Partial Public Class NTSXXVMAI
 
     Public Overridable Sub Contatto_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
+            lContatto = NTSCInt(CType(sender, NTSLabel).Tag)
             ApriInvioEmail()
         Catch ex As Exception
             Dim strRis As String

@@ -345,7 +345,10 @@ Partial Public Class NTSXXVMAI
 
     Public Overridable Sub wbEmail_DocumentCompleted(sender As Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles wbEmail.DocumentCompleted
         Try
-            ' This handler also runs after the encoding reload assigns DocumentStream.
+            ' The encoding reload raises this again; the attachments are built once per e-mail
+            ' that Apri loads.
+            If bAllegatiCreati Then Exit Sub
+            bAllegatiCreati = True
             CreaAllegati(lAltezza)
         Catch ex As Exception
             Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -500,7 +503,7 @@ Partial Public Class NTSXXVMAI
                     ' cerca il tag Meta Content Type 
                     lPosIni = strHtmlCpy.IndexOf("text/html; charset=")
                     If lPosIni = -1 Then
-                        lPosIni = strHtmlCpy.IndexOf("text/html; charset=")
+                        lPosIni = strHtmlCpy.IndexOf("text/html;charset=")
                     End If
                     If lPosIni <> -1 Then
                         ' ricerca di all'indietro l'apertura dell'etichetta corrispondente

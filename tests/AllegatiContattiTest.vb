@@ -43,12 +43,18 @@ Public Class AllegatiContattiTest
             env.Email(5, "Inoltrata", "<p>interna</p>", "Allegate")
             env.Sql("UPDATE EMAILS SET em_idmsgserver = 'msg1_rfc822_1_2' WHERE em_id = 5")
             env.Sql("INSERT INTO EMAILALL VALUES ('01', 1, 2, 'm1', '<BNET_EMAIL_ALLEGATA_2>', '')")
+            env.Email(6, "", "<p>senza oggetto</p>", "Allegate")
+            env.Sql("UPDATE EMAILS SET em_idmsgserver = 'msg1_rfc822_1_3' WHERE em_id = 6")
+            env.Sql("INSERT INTO EMAILALL VALUES ('01', 1, 3, 'm1', '<BNET_EMAIL_ALLEGATA_3>', '')")
             Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
+            Assert.Contains("(Nessun oggetto)", Ambiente.Testi(v.pnAllegati))
             v.Allegato_DoubleClick(Etichetta(v, "Inoltrata"), EventArgs.Empty)
             Ambiente.Attendi()
             Dim frm2 As FRMEMVMAI = Application.OpenForms.OfType(Of FRMEMVMAI)().Last()
             Assert.Equal(5, frm2.ctlVmai.lIdEmail)
             Assert.Equal("Inoltrata", frm2.ctlVmai.lbEm_oggetto.Text)
+            v.Apri()
+            Assert.True(v.pnInfoBus.Visible)
         End Using
     End Sub
 
@@ -90,11 +96,16 @@ Public Class AllegatiContattiTest
             v.tlbInviaAContatto.PerformClick()
             v.lContatto = 4
             v.tlbInviaAContatto.PerformClick()
+            Dim doppioClic As Reflection.MethodInfo = GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            doppioClic.Invoke(v.pnA.Controls(1), {EventArgs.Empty})
+            doppioClic.Invoke(v.lbEm_nomemitt, {EventArgs.Empty})
             Assert.Equal({"Anagrafica clienti\fornitori: BS__CLIE.CLS__CLIE non è in questo modulo. Chiave: APRI;F;1001",
                           "Il contatto non è collegato a nessun lead",
                           "Anagrafica Lead: SytaVan.FRMCRLEAD non è in questo modulo. Chiave: APRI;7",
                           "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=verdi@lead.it",
-                          "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=nascosto@altro.it"}, env.oApp.Messaggi)
+                          "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=nascosto@altro.it",
+                          "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=verdi@lead.it",
+                          "Composizione e-mail: SytaVan.FRMEMWMAI non è in questo modulo. Chiave: ; parametri: strPar3=rossi@forniture.it"}, env.oApp.Messaggi)
         End Using
     End Sub
 
@@ -122,8 +133,10 @@ Public Class AllegatiContattiTest
         Using env As New Ambiente
             env.Sql("INSERT INTO CRACT VALUES ('01', 5, 'Riunione di avvio', '')")
             env.Sql("UPDATE EMAILS SET em_meeting = 'I', em_codcrac = 5 WHERE em_id = 1")
+            env.Email(2, "Seconda", "<p>due</p>")
             Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
             Assert.True(v.pnEvento.Visible)
+            Assert.False(v.edEm_codcrac.Enabled)
             v.cmdSiConferma_Click(v.cmdSiConferma, EventArgs.Empty)
             Assert.True(v.lbSiConferma.Visible)
             Assert.Equal("A", env.Valore("SELECT ac_conferma FROM CRACT WHERE ac_codcrac = 5"))
@@ -132,6 +145,9 @@ Public Class AllegatiContattiTest
             Assert.True(v.lbNoConferma.Visible)
             Assert.False(v.lbSiConferma.Visible)
             Assert.Equal("R", env.Valore("SELECT em_meeting FROM EMAILS WHERE em_id = 1"))
+            v.tlbSuccessivo.PerformClick()
+            Assert.False(v.pnEvento.Visible)
+            Assert.True(v.edEm_codcrac.Enabled And v.cbEm_tipork.Enabled And v.edEm_codoppo.Enabled)
         End Using
     End Sub
 

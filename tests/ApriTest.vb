@@ -4,12 +4,14 @@ Public Class ApriTest
     <Fact>
     Public Sub ApreEmailConDestinatariCorpoEAllegati()
         Using env As New Ambiente
+            env.Destinatario(1, 4, "bruno@altro.it", "Bruno", "D", "X", 0, 0, "")
             Dim frm As FRMEMVMAI = env.Apri(1)
             Dim v As NTSXXVMAI = frm.ctlVmai
             Assert.True(v.pnTutto.Visible)
             Assert.Equal("Rossi Forniture", v.lbEm_nomemitt.Text)
             Assert.Equal({"Anna Operatrice ", "Verdi Lead"}, Ambiente.Testi(v.pnA))
             Assert.Equal({"Carla Copia"}, Ambiente.Testi(v.pnCc))
+            Assert.Equal({"Bruno"}, Ambiente.Testi(v.pnCcn))
             Assert.Equal("Offerta di dicembre", v.lbEm_oggetto.Text)
             Assert.StartsWith("01/12/2026", v.lbEm_dtorsent.Text)
             Assert.Equal("Testo della mail", v.wbEmail.Text)

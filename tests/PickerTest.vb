@@ -60,6 +60,8 @@ Public Class PickerTest
             Ambiente.AlDialogo(Of FRMXXSESC)(Sub(f) f.cmdAnnulla.PerformClick())
             v.tlbZoom.PerformClick()
             Assert.Equal({"0", "0"}, {v.edEm_numord.Text, v.edEm_numcontr.Text})
+            v.Apri()
+            Assert.True(v.pnInfoBus.Visible)
         End Using
     End Sub
 

@@ -28,13 +28,18 @@ Public Class PostaTest
     <Fact>
     Public Sub DaLeggereELettaCambianoEtichettaEColonna()
         Using env As New Ambiente
-            Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
+            Dim frm As FRMEMVMAI = env.Apri(1)
+            Dim v As NTSXXVMAI = frm.ctlVmai
             v.tlbNonLetta.PerformClick()
             Assert.True(v.lbNoLetta.Visible)
             Assert.Equal("N", env.Valore("SELECT em_letta FROM EMAILS WHERE em_id = 1"))
             v.tlbNonLetta.PerformClick()
             Assert.False(v.lbNoLetta.Visible)
             Assert.Equal("S", env.Valore("SELECT em_letta FROM EMAILS WHERE em_id = 1"))
+            Ambiente.Attendi(3300)
+            v.tlbNonLetta.PerformClick()
+            frm.Close()
+            Assert.Equal("N", env.Valore("SELECT em_letta FROM EMAILS WHERE em_id = 1"))
         End Using
     End Sub
 
@@ -46,7 +51,12 @@ Public Class PostaTest
             Ambiente.Attendi(3300)
             v.tlbSuccessivo.PerformClick()
             Assert.Equal("S", env.Valore("SELECT em_letta FROM EMAILS WHERE em_id = 1"))
+            Ambiente.Attendi(2000)
+            v.tlbSuccessivo.PerformClick()
+            Ambiente.Attendi(1500)
+            v.tlbPrecedente.PerformClick()
             Assert.Equal("N", env.Valore("SELECT em_letta FROM EMAILS WHERE em_id = 2"))
+            Assert.Equal("N", env.Valore("SELECT em_letta FROM EMAILS WHERE em_id = 3"))
         End Using
     End Sub
 
@@ -122,12 +132,22 @@ Public Class PostaTest
     <Fact>
     Public Sub CodificaTogliePaginaEColonnaDelCharset()
         Using env As New Ambiente
+            env.Email(2, "Seconda", "<html><head><meta content=""text/html;charset=iso-8859-1""></head><body>due</body></html>")
             Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
             v.tlbEncoding.PerformClick()
+            Ambiente.Attendi()
             Assert.DoesNotContain("charset", v.wbEmail.DocumentHtml)
             Assert.DoesNotContain("charset", CStr(v.dsVmai.Tables("EMAILS").Rows(0)("em_testomsg")))
             Assert.Contains("Testo della mail", v.wbEmail.Text)
             Assert.False(v.tlbEncoding.Visible)
+            Assert.Equal({"doc.txt (3 KB)"}, Ambiente.Testi(v.pnAllegati).Where(Function(t) t <> ""))
+            v.tlbSuccessivo.PerformClick()
+            Ambiente.Attendi()
+            Dim lAltezza As Integer = v.pnInfo.Height
+            v.tlbEncoding.PerformClick()
+            Ambiente.Attendi()
+            Assert.Equal(lAltezza, v.pnInfo.Height)
+            Assert.DoesNotContain("charset", v.wbEmail.DocumentHtml)
         End Using
     End Sub
 
