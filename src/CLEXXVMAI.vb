@@ -22,7 +22,7 @@ Public Class CLEXXVMAI
     Public strCartellaID As String = ""
     Public strChildParent As String = ""
     Public strDittaCorrente As String = ""
-    ''' <summary>The DataSet of the e-mail loaded last, or edited last.</summary>
+    ''' <summary>The DataSet of the e-mail loaded last.</summary>
     Public dsShared As DataSet
     Public lIdCorrente As Integer = 0
 
@@ -196,8 +196,9 @@ Public Class CLEXXVMAI
     Private Sub EmailsColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
         If Not bCambiato Then Return
         bCambiato = False
+        ' Only the loaded e-mail's row counts; a table of an e-mail loaded before is no longer the one worked on.
+        If e.Row.Table IsNot dsShared.Tables("EMAILS") Then Return
         Try
-            dsShared = e.Row.Table.DataSet
             bHasChanges = True
             AggiornaDescrizioni(e.Row)
             ThrowRemoteEvent(New NTSEventArgs("CHECKCAMBIODITTA", ""))

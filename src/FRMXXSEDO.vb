@@ -71,6 +71,8 @@ Public Class FRMXXSEDO
             Else
                 edAnno.Text = NTSCStr(oPar.strPar3)
             End If
+            ' Il chiamante tiene l'anno che passa: la ricerca resta su quello.
+            edAnno.Enabled = False
         Catch ex As Exception
             Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try

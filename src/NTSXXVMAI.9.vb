@@ -275,9 +275,10 @@ Partial Public Class NTSXXVMAI
 
     Public Overridable Sub cbCodditt_SelectedValueChanged(sender As Object, e As System.EventArgs) Handles cbCodditt.SelectedValueChanged
         Try
-            ' The chosen company becomes the one the viewer and its entity work in.
+            ' The chosen company becomes the one the viewer, its form and its entity work in.
             strDitta = NTSCStr(cbCodditt.SelectedValue)
             oCleVmai.strDittaCorrente = strDitta
+            oParent.DittaCorrente = strDitta
         Catch ex As Exception
             Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try

@@ -282,6 +282,7 @@ Namespace SytaVan
                 Return True
             End If
             Dim dt As DataTable = ListaTabella(t, strDitta, t.strKey & " = @f0", New Object() {If(strTipo = "N", CObj(NTSCInt(strCod)), strCod)})
+            strDescr = ""
             If dt.Rows.Count = 0 Then Return False
             strDescr = NTSCStr(dt.Rows(0)(t.strDescr))
             dttRis = dt
@@ -441,9 +442,14 @@ Namespace SytaVan
             If bEnd Then ctl.ResumeLayout() Else ctl.SuspendLayout()
         End Sub
 
+        ''' <summary>Removes the bindings of the controls under ctl; a removed binding writes to its column no more.</summary>
         Public Sub NTSFormClearDataBinding(ctl As Control)
             For Each c As Control In Tutti(ctl)
-                If TypeOf c Is INTSBindable Then c.DataBindings.Clear()
+                If Not TypeOf c Is INTSBindable Then Continue For
+                For Each b As Binding In c.DataBindings
+                    b.DataSourceUpdateMode = DataSourceUpdateMode.Never
+                Next
+                c.DataBindings.Clear()
             Next
         End Sub
 
@@ -454,9 +460,22 @@ Namespace SytaVan
                 If b Is Nothing OrElse b.NTSDbField = "" Then Continue For
                 Dim strCol As String = b.NTSDbField.Substring(b.NTSDbField.IndexOf("."c) + 1)
                 c.DataBindings.Clear()
-                c.DataBindings.Add(New Binding(b.NTSBindProperty, bs, strCol, True,
-                                               If(TypeOf c Is ComboBox, DataSourceUpdateMode.OnPropertyChanged, DataSourceUpdateMode.Never)))
+                Dim bnd As New Binding(b.NTSBindProperty, bs, strCol, True,
+                                       If(TypeOf c Is ComboBox, DataSourceUpdateMode.OnPropertyChanged, DataSourceUpdateMode.Never)) With {.FormattingEnabled = True}
+                AddHandler bnd.BindingComplete, AddressOf ScritturaCompleta
+                c.DataBindings.Add(bnd)
             Next
+        End Sub
+
+        ''' <summary>
+        ''' A value written to its column ends the row's edit and shows the row again, so the other controls on it show what the
+        ''' write changed (FormattingEnabled is set apart: Mono's constructor drops it, and without it no BindingComplete is raised).
+        ''' </summary>
+        Private Shared Sub ScritturaCompleta(sender As Object, e As BindingCompleteEventArgs)
+            If e.BindingCompleteContext = BindingCompleteContext.DataSourceUpdate AndAlso e.BindingCompleteState = BindingCompleteState.Success Then
+                e.Binding.BindingManagerBase.EndCurrentEdit()
+                CType(e.Binding.DataSource, BindingSource).ResetBindings(False)
+            End If
         End Sub
 
         Public Sub NTSFormRefreshDataBinding(ctl As Control)

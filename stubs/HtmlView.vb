@@ -23,7 +23,15 @@ Namespace SytaVan
 
         Public Property AllowNavigation As Boolean = True
         Public Property ScriptErrorsSuppressed As Boolean
-        Public Property WebBrowserShortcutsEnabled As Boolean = True
+        ''' <summary>The page's own shortcuts (copy, select all, print); off, the page handles none of them.</summary>
+        Public Property WebBrowserShortcutsEnabled As Boolean
+            Get
+                Return ShortcutsEnabled
+            End Get
+            Set(value As Boolean)
+                ShortcutsEnabled = value
+            End Set
+        End Property
         Public ReadOnly Property Document As HtmlViewDocument
 
         Public Sub New()
@@ -89,7 +97,7 @@ Namespace SytaVan
 
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)
-            If e.Control AndAlso e.KeyCode = Keys.P Then
+            If WebBrowserShortcutsEnabled AndAlso e.Control AndAlso e.KeyCode = Keys.P Then
                 File.WriteAllText(PrintFile, strHtml)
                 e.Handled = True
             End If

@@ -10,7 +10,7 @@ Public Class CollegamentiTest
             Assert.True(v.cbCodditt.Enabled)
             v.edEm_codcrac.NTSTextDB = "5"
             Assert.True(v.oCleVmai.bHasChanges)
-            Assert.Equal("Riunione di avvio", v.dsVmai.Tables("EMAILS").Rows(0)("xx_attivita"))
+            Assert.Equal("Riunione di avvio", v.lbXx_attivita.Text)
             Assert.False(v.cbCodditt.Enabled)
             env.oApp.Risposte.Enqueue(DialogResult.Yes)
             v.tlbSalva.PerformClick()
@@ -18,6 +18,7 @@ Public Class CollegamentiTest
             Assert.Equal(5L, env.Valore("SELECT em_codcrac FROM EMAILS WHERE em_id = 1"))
             v.Apri()
             Assert.Equal("5", v.edEm_codcrac.Text)
+            Assert.Equal("Riunione di avvio", v.lbXx_attivita.Text)
         End Using
     End Sub
 
@@ -53,6 +54,7 @@ Public Class CollegamentiTest
     <Fact>
     Public Sub TipoDocumentoDisponeICampi()
         Using env As New Ambiente
+            env.Email(2, "Seconda", "<p>due</p>")
             Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
             Dim dt As New DataTable
             dt.Columns.Add("val")
@@ -74,6 +76,14 @@ Public Class CollegamentiTest
             Assert.Equal("Contratto", v.lbXx_numcontr.Text)
             Assert.True(v.edEm_numcontr.Enabled)
             Assert.False(v.edEm_numord.Enabled)
+            Dim dtPrima As DataTable = v.dsVmai.Tables("EMAILS")
+            v.tlbSuccessivo.PerformClick()
+            v.tlbPrecedente.PerformClick()
+            Assert.Equal("§", dtPrima.Rows(0)("em_tipork"))
+            v.cbEm_tipork.SelectedValue = "A"
+            env.oApp.Risposte.Enqueue(DialogResult.Yes)
+            v.tlbSalva.PerformClick()
+            Assert.Equal("A", env.Valore("SELECT em_tipork FROM EMAILS WHERE em_id = 1"))
         End Using
     End Sub
 

@@ -123,6 +123,17 @@ Public Class Ambiente
         tm.Start()
     End Sub
 
+    ''' <summary>Types keys into the control as the keyboard does (SendKeys needs the active window that a window manager gives).</summary>
+    Public Shared Sub Tasti(ctl As Control, strTasti As String)
+        Const bf As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static
+        ctl.Focus()
+        GetType(SendKeys).GetMethod("Parse", bf).Invoke(Nothing, {strTasti})
+        Dim q As Collections.Queue = CType(GetType(SendKeys).GetField("keys", bf).GetValue(Nothing), Collections.Queue)
+        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("SendInput", bf).Invoke(Nothing, {ctl.Handle, q})
+        q.Clear()
+        Attendi()
+    End Sub
+
     Public Shared Function Testi(pn As Control) As List(Of String)
         Return pn.Controls.Cast(Of Control)().Select(Function(c) c.Text).ToList()
     End Function

@@ -90,6 +90,7 @@ Public Class PickerTest
             Dim v As NTSXXVMAI = Viewer(env, "O")
             v.edEm_serie.NTSTextDB = "A"
             Ambiente.AlDialogo(Of FRMXXSEDO)(Sub(f)
+                                                 Assert.False(f.edAnno.Enabled)
                                                  f.cmdRicerca.PerformClick()
                                                  Assert.Equal(2, f.grvOrd.RowCount)
                                                  Scegli(f.grOrd, 1)
@@ -120,12 +121,18 @@ Public Class PickerTest
     <Fact>
     Public Sub ZoomStandardDellAttivita()
         Using env As New Ambiente
-            env.Sql("INSERT INTO CRACT VALUES ('01', 5, 'Riunione', ''), ('01', 6, 'Chiamata', '')")
+            env.Sql("INSERT INTO CRACT VALUES ('01', 5, 'Riunione', ''), ('02', 5, 'Visita', ''), ('02', 6, 'Chiamata', '')")
             Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
+            v.cbCodditt.SelectedValue = "02"
             v.edEm_codcrac.Visible = True
             v.edEm_codcrac.Focus()
-            env.oApp.Zoom = Function(dt) 1
+            Dim lRighe As Integer
+            env.oApp.Zoom = Function(dt)
+                                lRighe = dt.Rows.Count
+                                Return 1
+                            End Function
             v.tlbZoom.PerformClick()
+            Assert.Equal(2, lRighe)
             Assert.Equal("6", v.edEm_codcrac.Text)
             Assert.Equal("Chiamata", v.dsVmai.Tables("EMAILS").Rows(0)("xx_attivita"))
         End Using

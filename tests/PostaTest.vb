@@ -158,6 +158,9 @@ Public Class PostaTest
             v.wbEmail.Select(0, 5)
             v.wbEmail_PreviewKeyDown(v.wbEmail, New PreviewKeyDownEventArgs(Keys.Control Or Keys.C))
             Assert.Equal("Testo", Clipboard.GetText())
+            v.wbEmail.Select(0, 0)
+            Ambiente.Tasti(v.wbEmail, "^c")
+            Assert.Equal("Testo", Clipboard.GetText())
         End Using
     End Sub
 End Class

@@ -7,7 +7,7 @@ Public Class StampaApriTest
     Public Sub AnteprimaConIntestazioneEStampa()
         Using env As New Ambiente
             env.Sql("INSERT INTO CRACT VALUES ('01', 5, 'Riunione di avvio', '')")
-            env.Sql("UPDATE EMAILS SET em_codcrac = 5, em_testomsg = '<html><body><object id=ieooui classid=x></object><p>Testo della mail</p></body></html>' WHERE em_id = 1")
+            env.Sql("UPDATE EMAILS SET em_codcrac = 5, em_codoppo = 99, em_testomsg = '<html><body><object id=ieooui classid=x></object><p>Testo della mail</p></body></html>' WHERE em_id = 1")
             env.Email(2, "Seconda", "<p>due</p>")
             Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
             Dim strPagina As String = ""
@@ -22,6 +22,7 @@ Public Class StampaApriTest
             Assert.Contains("A: Anna Operatrice, Verdi Lead", strPagina)
             Assert.Contains("Cc: Carla Copia", strPagina)
             Assert.Contains("Attività: 5 - Riunione di avvio", strPagina)
+            Assert.DoesNotContain("99 - Riunione", strPagina)
             Assert.Contains("Inviato: " & v.lbEm_dtorsent.Text, strPagina)
             Assert.True(strPagina.IndexOf("Oggetto: Offerta di dicembre") < strPagina.IndexOf("Testo della mail"))
             Dim strStampa As String = File.ReadAllText(HtmlView.PrintFile)
