@@ -103,10 +103,10 @@ Partial Public Class NTSXXVMAI
 
             If Not dsVmai Is Nothing Then
                 If dsVmai.Tables.Count <> 0 Then
-                    ' The message is marked as read ("S") on close only when bLetta is set, that is
-                    ' after the read interval and unless it was marked unread. This happens before
+                    ' The message is marked as read ("S") on close only when bLetta is set or the
+                    ' main toolbar is visible, unless the user marked it unread. This happens before
                     ' the attachment folder is removed.
-                    If bLetta Then
+                    If bLetta Or (tlbMain.Visible And Not lbNoLetta.Visible) Then
                         ChiediNotificaLettura()
                         oCleVmai.ImpostaLetta("S")
                     End If

@@ -429,6 +429,16 @@ Namespace SytaVan
             Return True
         End Function
 
+        ''' <summary>Disposes the window's controls while it still stands, so a question they ask on closing is shown and answered (Mono destroys the window first).</summary>
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then
+                For Each c As Control In Controls.Cast(Of Control)().ToList()
+                    c.Dispose()
+                Next
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
         Public Shared Iterator Function Tutti(ctl As Control) As IEnumerable(Of Control)
             For Each c As Control In ctl.Controls
                 Yield c
@@ -465,17 +475,23 @@ Namespace SytaVan
                 AddHandler bnd.BindingComplete, AddressOf ScritturaCompleta
                 c.DataBindings.Add(bnd)
             Next
+            RemoveHandler bs.ListChanged, AddressOf RigaCambiata
+            AddHandler bs.ListChanged, AddressOf RigaCambiata
         End Sub
 
         ''' <summary>
-        ''' A value written to its column ends the row's edit and shows the row again, so the other controls on it show what the
-        ''' write changed (FormattingEnabled is set apart: Mono's constructor drops it, and without it no BindingComplete is raised).
+        ''' A value written to its column ends the row's edit, so the row's change shows it again (FormattingEnabled is set apart:
+        ''' Mono's constructor drops it, and without it no BindingComplete is raised).
         ''' </summary>
         Private Shared Sub ScritturaCompleta(sender As Object, e As BindingCompleteEventArgs)
             If e.BindingCompleteContext = BindingCompleteContext.DataSourceUpdate AndAlso e.BindingCompleteState = BindingCompleteState.Success Then
                 e.Binding.BindingManagerBase.EndCurrentEdit()
-                CType(e.Binding.DataSource, BindingSource).ResetBindings(False)
             End If
+        End Sub
+
+        ''' <summary>A changed row (a write, or RejectChanges) is shown again on every control bound to it, as .NET's binding does and Mono's does not.</summary>
+        Private Shared Sub RigaCambiata(sender As Object, e As System.ComponentModel.ListChangedEventArgs)
+            If e.ListChangedType = System.ComponentModel.ListChangedType.ItemChanged Then CType(sender, BindingSource).ResetBindings(False)
         End Sub
 
         Public Sub NTSFormRefreshDataBinding(ctl As Control)

@@ -5,8 +5,9 @@ Public Class CollegamentiTest
     <Fact>
     Public Sub CollegamentoSalvatoResta()
         Using env As New Ambiente
-            env.Sql("INSERT INTO CRACT VALUES ('01', 5, 'Riunione di avvio', '')")
-            Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
+            env.Sql("INSERT INTO CRACT VALUES ('01', 5, 'Riunione di avvio', ''), ('01', 6, 'Telefonata', '')")
+            Dim frm As FRMEMVMAI = env.Apri(1)
+            Dim v As NTSXXVMAI = frm.ctlVmai
             Assert.True(v.cbCodditt.Enabled)
             v.edEm_codcrac.NTSTextDB = "5"
             Assert.True(v.oCleVmai.bHasChanges)
@@ -19,6 +20,16 @@ Public Class CollegamentiTest
             v.Apri()
             Assert.Equal("5", v.edEm_codcrac.Text)
             Assert.Equal("Riunione di avvio", v.lbXx_attivita.Text)
+            v.edEm_codcrac.NTSTextDB = "6"
+            Assert.Equal("Telefonata", v.lbXx_attivita.Text)
+            env.oApp.Risposte.Enqueue(DialogResult.Yes)
+            v.tlbRipristina.PerformClick()
+            Assert.Equal("5", v.edEm_codcrac.Text)
+            Assert.Equal("Riunione di avvio", v.lbXx_attivita.Text)
+            env.oApp.Messaggi.Clear()
+            frm.Close()
+            Assert.Empty(env.oApp.Messaggi)
+            Assert.Equal(5L, env.Valore("SELECT em_codcrac FROM EMAILS WHERE em_id = 1"))
         End Using
     End Sub
 
@@ -96,6 +107,15 @@ Public Class CollegamentiTest
             Assert.Equal("02", v.strDitta)
             Assert.Equal("02", v.oCleVmai.strDittaCorrente)
             Assert.True(v.oCleVmai.bHasChanges)
+            env.oApp.Risposte.Enqueue(DialogResult.Yes)
+            v.tlbRipristina.PerformClick()
+            Assert.Equal("01", v.cbCodditt.SelectedValue)
+            v.cbCodditt.SelectedValue = "02"
+            env.oApp.Risposte.Enqueue(DialogResult.Yes)
+            v.tlbSalva.PerformClick()
+            Assert.Equal("02", env.Valore("SELECT codditt FROM EMAILS WHERE em_id = 1"))
+            Assert.Equal(3L, env.Valore("SELECT COUNT(*) FROM EMAILDES WHERE codditt = '02' AND em_id = 1"))
+            Assert.Equal("02", env.Valore("SELECT codditt FROM EMAILALL WHERE em_id = 1"))
         End Using
     End Sub
 End Class

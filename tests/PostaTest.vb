@@ -73,6 +73,12 @@ Public Class PostaTest
             Dim lRicevuta As Object = env.Valore("SELECT em_id FROM EMAILS WHERE em_cartella = 'Posta in uscita' AND em_oggetto = 'Letto: Offerta di dicembre'")
             Assert.NotNull(lRicevuta)
             Assert.Equal("rossi@forniture.it", env.Valore("SELECT emd_dest FROM EMAILDES WHERE em_id = @p0", lRicevuta))
+            env.Email(9, "Seconda", "<p>due</p>")
+            env.Sql("UPDATE EMAILS SET em_richric = 'rossi@forniture.it' WHERE em_id = 9")
+            env.oApp.Risposte.Enqueue(DialogResult.Yes)
+            env.Apri(9).Close()
+            Assert.Equal("S", env.Valore("SELECT em_letta FROM EMAILS WHERE em_id = 9"))
+            Assert.NotNull(env.Valore("SELECT em_id FROM EMAILS WHERE em_cartella = 'Posta in uscita' AND em_oggetto = 'Letto: Seconda'"))
         End Using
     End Sub
 
