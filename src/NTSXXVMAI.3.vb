@@ -281,9 +281,9 @@ Partial Public Class NTSXXVMAI
 
             oCleVmai.oCleCmai = oCallParams.ctlPar1
 
-            ' Digits are joined with no separator or padding, so millisecond 7, day 45, minute 3,
-            ' second 9 and hour 14 give "7453914".
-            oCleVmai.strCartellaID = String.Concat(New String() {CStr(Now.Millisecond), CStr(Now.DayOfYear), CStr(Now.Minute), CStr(Now.Second), CStr(Now.Hour)})
+            ' Each part keeps its full width, so millisecond 7, day 45, minute 3, second 9 and hour 14
+            ' give "007045030914", and no two moments of a year give the same digits.
+            oCleVmai.strCartellaID = String.Concat(New String() {Now.Millisecond.ToString("000"), Now.DayOfYear.ToString("000"), Now.Minute.ToString("00"), Now.Second.ToString("00"), Now.Hour.ToString("00")})
 
             ' A zero id means there is no e-mail to show.
             If oCallParams.dPar1 <> 0 Then
@@ -311,6 +311,7 @@ Partial Public Class NTSXXVMAI
                 edEm_vers.Enabled = False
                 edEm_codoppo.Enabled = False
                 edEm_codcrac.Enabled = False
+                edEm_codcamp.Enabled = False
             End If
 
             Apri()

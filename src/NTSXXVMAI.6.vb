@@ -69,7 +69,7 @@ Partial Public Class NTSXXVMAI
                 ' The swap happens only when a utf-8 declaration appears before the first <body>,
                 ' so body text mentioning the charset alone does not trigger it.
                 If lMarkPosition > -1 And lMarkPosition < lMarkPositionBody And lMarkPositionBody > -1 Then
-                    strData = strData.Replace("charset=utf-8", "charset=ISO-8859-1")
+                    strData = System.Text.RegularExpressions.Regex.Replace(strData, "charset=utf-8", "charset=ISO-8859-1", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                 End If
             End If
 
@@ -170,6 +170,7 @@ Partial Public Class NTSXXVMAI
             pnCcn.Height = 15
             pnAllegati.Height = 20
             pnInfoBus.Height = 101
+            pnFitt.Height = 15
             lAltA = 0
             lAltCc = 0
             lAltCcn = 0

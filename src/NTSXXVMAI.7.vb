@@ -195,10 +195,12 @@ Partial Public Class NTSXXVMAI
                     'In questo modo ottengo l'icona associata al formato.
                     strPercorso = oApp.Dir & "\allegati\" & oCleVmai.strCartellaID & "\" & strNomeFile
                     lTmp = 0
-                    oIcoAss = Icon.FromHandle(ExtractAssociatedIcon(Me.Handle, strPercorso, lTmp))
+                    Dim hIcona As IntPtr = ExtractAssociatedIcon(Me.Handle, strPercorso, lTmp)
+                    oIcoAss = Icon.FromHandle(hIcona)
 
                     pnAllegati.Controls.Add(mypic)
                     mypic.Image = oIcoAss.ToBitmap()
+                    DestroyIcon(hIcona)
                     mypic.Size = New System.Drawing.Size(20, 20)
                     mypic.Top = lAltAll
                 Catch ex As Exception
@@ -369,8 +371,8 @@ Partial Public Class NTSXXVMAI
         Try
             'Impedisco l'apertura dei link presenti nella email
             If e.Url.AbsoluteUri() <> "about:blank" And e.Url.AbsoluteUri().IndexOf("ieframe.dll") = -1 Then
-                'Apro il links presente nella email con il browser predefinito
-                oParent.NTSProcessStart(e.Url.ToString(), "")
+                'Apro con il browser predefinito solo i link web (http, https, mailto) presenti nella email; file e altri schemi non si aprono
+                If e.Url.Scheme = Uri.UriSchemeHttp Or e.Url.Scheme = Uri.UriSchemeHttps Or e.Url.Scheme = Uri.UriSchemeMailto Then oParent.NTSProcessStart(e.Url.ToString(), "")
                 e.Cancel = True
             End If
         Catch ex As Exception

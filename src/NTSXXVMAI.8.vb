@@ -384,7 +384,9 @@ Partial Public Class NTSXXVMAI
             If e.Item.ToString().Substring(0, 1) <> "-" Then Exit Sub
 
             e.Appearance.DrawBackground(e.Cache, e.Bounds)
-            e.Graphics.DrawString(e.Item.ToString(), New Font("Tahoma", 8.25F, FontStyle.Bold), Brushes.Black, e.Bounds)
+            Using fntGrassetto As New Font("Tahoma", 8.25F, FontStyle.Bold)
+                e.Graphics.DrawString(e.Item.ToString(), fntGrassetto, Brushes.Black, e.Bounds)
+            End Using
             e.Handled = True
         Catch ex As Exception
             GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)

@@ -400,8 +400,10 @@ Partial Public Class NTSXXVMAI
             ' Clears anything the dispose loop left behind, so a reload never shows duplicate
             ' tags.
             pnFitt.Controls.Clear()
-            ' lDim and lAlt start at zero on each reload, so placement restarts from the top-left
-            ' corner.
+            ' The rows the previous tags added are taken off both panels, and lDim and lAlt start
+            ' at zero, so placement restarts from the top-left corner of a one-row panel.
+            pnInfoBus.Height -= pnFitt.Height - 15
+            pnFitt.Height = 15
             For nIndice = 0 To dsVmai.Tables("EMAILDES").Rows.Count - 1
                 drEmailDes = dsVmai.Tables("EMAILDES").Rows(nIndice)
                 ' Only rows with emd_tipodes "B" produce a tag. All other recipient rows are

@@ -56,6 +56,9 @@ Partial Public Class NTSXXVMAI
         Public Shared Function ExtractAssociatedIcon(ByVal hInst As IntPtr, _
             <MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef lpIconPath As String, ByRef lpiIcon As Integer) As IntPtr
     End Function
+    <DllImport("user32", SetLastError:=True)> _
+        Public Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
 #End Region
 
 

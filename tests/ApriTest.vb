@@ -21,6 +21,28 @@ Public Class ApriTest
     End Sub
 
     <Fact>
+    Public Sub CharsetMaiuscoloConAccentiDiventaLatin1()
+        Using env As New Ambiente
+            env.Email(2, "Città", "<html><head><meta content=""text/html; charset=UTF-8""></head><body><p>Perché</p></body></html>")
+            Dim v As NTSXXVMAI = env.Apri(2).ctlVmai
+            Assert.Contains("charset=ISO-8859-1", v.wbEmail.DocumentHtml)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SoloILinkWebSiAprono()
+        Using env As New Ambiente
+            Dim v As NTSXXVMAI = env.Apri(1).ctlVmai
+            Dim ev As New WebBrowserNavigatingEventArgs(New Uri("file:///tmp/prova.exe"), "")
+            v.wbEmail_Navigating(v.wbEmail, ev)
+            Assert.True(ev.Cancel)
+            Assert.Empty(env.oApp.Avviati)
+            v.wbEmail_Navigating(v.wbEmail, New WebBrowserNavigatingEventArgs(New Uri("https://example.org/x"), ""))
+            Assert.Equal({"https://example.org/x"}, env.oApp.Avviati)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EmailInesistenteDaIlMessaggioEChiude()
         Using env As New Ambiente
             Dim frm As FRMEMVMAI = env.Apri(99)
