@@ -47,10 +47,10 @@ Public Class FRMXXPRIN
         End Try
     End Function
 
-    Public Overridable Sub InitEntity(ByRef cleGsof As CLEXXVMAI)
+    Public Overridable Sub InitEntity(ByRef cleVmai As CLEXXVMAI)
         'L'istruzione successiva assegna il riferimento ad una proprietà della 
         'form, per l'intera durata della sessione
-        oCleVmai = cleGsof
+        oCleVmai = cleVmai
 
         ' Each call adds another handler, so calling this twice delivers every RemoteEvent twice.
         AddHandler oCleVmai.RemoteEvent, AddressOf GestisciEventiEntity

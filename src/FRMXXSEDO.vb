@@ -93,7 +93,7 @@ Public Class FRMXXSEDO
         End Try
     End Sub
 
-    Public Overridable Sub cmdOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSeleziona.Click
+    Public Overridable Sub cmdSeleziona_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSeleziona.Click
         Try
             ' Prima della ricerca la finestra resta aperta; una ricerca vuota chiude senza scelta.
             If dsOrd Is Nothing Then Exit Sub
@@ -118,7 +118,7 @@ Public Class FRMXXSEDO
 
     Public Overridable Sub grvOrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grvOrd.KeyDown
         Try
-            If e.KeyCode = Keys.Enter AndAlso grvOrd.Focused AndAlso grvOrd.RowCount > 0 Then cmdOk_Click(Me, Nothing)
+            If e.KeyCode = Keys.Enter AndAlso grvOrd.Focused AndAlso grvOrd.RowCount > 0 Then cmdSeleziona_Click(Me, Nothing)
         Catch ex As Exception
             Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
@@ -126,7 +126,7 @@ Public Class FRMXXSEDO
 
     Public Overridable Sub grOrd_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grOrd.MouseDoubleClick
         Try
-            cmdOk_Click(Me, Nothing)
+            cmdSeleziona_Click(Me, Nothing)
         Catch ex As Exception
             Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try

@@ -86,7 +86,7 @@ Public Class FRMXXSEOF
         End Try
     End Sub
 
-    Public Overridable Sub cmdOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSeleziona.Click
+    Public Overridable Sub cmdSeleziona_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSeleziona.Click
         Try
             ' Prima della ricerca la finestra resta aperta; una ricerca vuota chiude senza scelta.
             If dsOff Is Nothing Then Exit Sub
@@ -112,7 +112,7 @@ Public Class FRMXXSEOF
 
     Public Overridable Sub grvOff_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grvOff.KeyDown
         Try
-            If e.KeyCode = Keys.Enter AndAlso grvOff.Focused AndAlso grvOff.RowCount > 0 Then cmdOk_Click(Me, Nothing)
+            If e.KeyCode = Keys.Enter AndAlso grvOff.Focused AndAlso grvOff.RowCount > 0 Then cmdSeleziona_Click(Me, Nothing)
         Catch ex As Exception
             Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
@@ -120,7 +120,7 @@ Public Class FRMXXSEOF
 
     Public Overridable Sub grOff_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grOff.MouseDoubleClick
         Try
-            cmdOk_Click(Me, Nothing)
+            cmdSeleziona_Click(Me, Nothing)
         Catch ex As Exception
             Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try

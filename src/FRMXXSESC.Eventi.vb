@@ -25,7 +25,7 @@ Partial Public Class FRMXXSESC
                                oApp.ErrorLogFile, True)
         End Try
     End Sub
-    Public Overridable Sub cmdOk_Click _
+    Public Overridable Sub cmdSeleziona_Click _
                 (ByVal sender As Object, _
                 ByVal e As System.EventArgs) _
             Handles cmdSeleziona.Click
@@ -95,7 +95,7 @@ Partial Public Class FRMXXSESC
 
     End Sub
 
-    Public Overridable Sub edLeadDa_Validated _
+    Public Overridable Sub edContoDa_Validated _
                 (ByVal sender As Object, _
                 ByVal e As System.EventArgs) _
                 Handles edContoDa.Validated
@@ -122,7 +122,7 @@ Partial Public Class FRMXXSESC
             If e.KeyCode = Keys.Enter Then
                 ' Enter selects a row only when the grid has focus and holds rows.
                 If grvScad.Focused And grvScad.RowCount > 0 Then
-                    cmdOk_Click(Me, Nothing)
+                    cmdSeleziona_Click(Me, Nothing)
                 End If
             End If
         Catch Err As Exception
@@ -132,13 +132,13 @@ Partial Public Class FRMXXSESC
         End Try
 
     End Sub
-    Public Overridable Sub grSesc_MouseDoubleClick _
+    Public Overridable Sub grScad_MouseDoubleClick _
             (ByVal sender As Object, _
             ByVal e As System.Windows.Forms.MouseEventArgs) _
         Handles grScad.MouseDoubleClick
 
         Try
-            cmdOk_Click(Me, Nothing)
+            cmdSeleziona_Click(Me, Nothing)
         Catch Err As Exception
             Dim strRis As String
             strRis = GestError(Err, Me, "", oApp.InfoError, _

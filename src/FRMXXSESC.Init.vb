@@ -109,8 +109,8 @@ Partial Public Class FRMXXSESC
         End Try
     End Function
 
-    Public Overridable Sub InitEntity(ByRef cleGsof As CLEXXVMAI)
-        oCleVmai = cleGsof
+    Public Overridable Sub InitEntity(ByRef cleVmai As CLEXXVMAI)
+        oCleVmai = cleVmai
         ' Every call adds another subscription to RemoteEvent. A handler attached to an entity
         ' passed in earlier stays attached.
         AddHandler oCleVmai.RemoteEvent, AddressOf Me.GestisciEventiEntity
