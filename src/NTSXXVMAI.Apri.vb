@@ -416,12 +416,10 @@ Partial Public Class NTSXXVMAI
     ''' error it returns the default False.
     ''' </summary>
     Public Overridable Function CreaACc(ByRef lAltezza As Integer) As Boolean
-        Const NOMEFUNZIONE As String = "CreaACc(lStringLenAttachs, lAltezza)"
-
         Dim lCnt_A As Integer
         Dim lCnt_Cc As Integer
         Dim lCnt_Ccn As Integer
-        Dim lCntAllegati As Integer
+        Dim lCnt_Fitt As Integer
 
         Dim bCcnPresente As Boolean
         Dim strStato As String
@@ -471,7 +469,7 @@ Partial Public Class NTSXXVMAI
                             PosizionaACc(pnCcn, strEmail, strNome, lAltezza, lCnt_Ccn, lAltCcn, NTSCStr(.Item("emd_tipodest")), NTSCInt(.Item("emd_riga")))
                             bCcnPresente = True
                         Case "B"
-                            PosizionaACc(pnFitt, strEmail, strNome, lAltezza, lCntAllegati, lAltFitt, NTSCStr(.Item("emd_tipodest")), NTSCInt(.Item("emd_riga")))
+                            PosizionaACc(pnFitt, strEmail, strNome, lAltezza, lCnt_Fitt, lAltFitt, NTSCStr(.Item("emd_tipodest")), NTSCInt(.Item("emd_riga")))
                     End Select
                 End With
             Next

@@ -11,7 +11,7 @@ Imports System.IO
 Partial Public Class NTSXXVMAI
     Inherits NTSUserControl
 
-    Public Overridable Function PosizionaACc(ByRef pnCon As NTSPanel, ByVal strEmail As String, ByVal strDest As String, ByVal lAltezza As Integer, ByRef lDim As Integer, ByRef lAlt As Integer, ByVal strTipoDest As String, ByVal lCount As Integer) As Boolean
+    Public Overridable Function PosizionaACc(ByRef pnCon As NTSPanel, ByVal strEmail As String, ByVal strDest As String, ByVal lAltezza As Integer, ByRef lDim As Integer, ByRef lAlt As Integer, ByVal strTipoDest As String, ByVal lRiga As Integer) As Boolean
         Dim lblAppoggio As New NTSLabel
         Try
             'Aggiungo una Label.
@@ -37,7 +37,7 @@ Partial Public Class NTSXXVMAI
             End Select
 
             'Inserisco il tag della label.
-            lblAppoggio.Tag = lCount
+            lblAppoggio.Tag = lRiga
 
             'Controlli per il wrap delle email mano a mano.
             If lDim + lblAppoggio.Width > pnCon.Width Then
@@ -100,9 +100,9 @@ Partial Public Class NTSXXVMAI
         Dim bDecodificato As Boolean = False
         Try
             'apro delle delegate:
-            Dim oDel As New TDelegate(AddressOf AggiungiAllegato)
-            Dim oDel1 As New TDelegate(AddressOf AggiungiEmailAllegata)
-            Dim oDel2 As New TDelegate(AddressOf VisualizzaAllegati)
+            Dim oDelAllegato As New TDelegate(AddressOf AggiungiAllegato)
+            Dim oDelEmailAllegata As New TDelegate(AddressOf AggiungiEmailAllegata)
+            Dim oDelVisualizzaAllegati As New TDelegate(AddressOf VisualizzaAllegati)
 
             ' Restarts the horizontal offset. lAltAll is not reset here and continues from its
             ' current value.
@@ -122,7 +122,7 @@ Partial Public Class NTSXXVMAI
                             ' Invoke blocks until the UI thread has finished, so lIdMailAllegata
                             ' cannot be overwritten by the next row while it is in use.
                             ' BeginInvoke would break this handoff.
-                            Me.Invoke(oDel1)
+                            Me.Invoke(oDelEmailAllegata)
                         Else
                             'Verifico se il file è stato decodificato.
                             bDecodificato = False
@@ -150,14 +150,14 @@ Partial Public Class NTSXXVMAI
 
                             ' This is also a synchronous Invoke: strNomeFile keeps this row's
                             ' value until AggiungiAllegato returns.
-                            Me.Invoke(oDel)
+                            Me.Invoke(oDelAllegato)
                         End If
                     End If
                 End With
             Next
             ' Runs once after all rows, so visibility is decided from bAllegatoPresente over the
             ' whole table.
-            Me.Invoke(oDel2)
+            Me.Invoke(oDelVisualizzaAllegati)
 
         Catch ex As System.Threading.ThreadAbortException
             'Gestisco l'eccezione di chiusura del thread.
@@ -265,7 +265,7 @@ Partial Public Class NTSXXVMAI
         End Try
     End Function
     Public Overridable Sub AggiungiEmailAllegata()
-        Dim oDtAppPicture As New DataTable
+        Dim dtEmailAllegata As New DataTable
         Dim lblApp As New NTSLabel
         Dim myPic As New NTSPictureBox
         Try
@@ -273,11 +273,11 @@ Partial Public Class NTSXXVMAI
             ' Row 0 of EMAILS is the message being shown. Its server id, em_id and the attachment
             ' number build the key of the attached mail.
             Dim oDaRow As DataRow = dsVmai.Tables("EMAILS").Rows(0)
-            If Not oCleVmai.CercaEmailAllegata(NTSCStr(oDaRow("codditt")), NTSCStr(oDaRow("em_idmsgserver")) & "_rfc822_" & NTSCStr(oDaRow("em_id")) & "_" & lIdMailAllegata, oDtAppPicture) Then
+            If Not oCleVmai.CercaEmailAllegata(NTSCStr(oDaRow("codditt")), NTSCStr(oDaRow("em_idmsgserver")) & "_rfc822_" & NTSCStr(oDaRow("em_id")) & "_" & lIdMailAllegata, dtEmailAllegata) Then
                 Exit Sub
             Else
                 oDaRow = Nothing
-                If oDtAppPicture.Rows.Count = 0 Then
+                If dtEmailAllegata.Rows.Count = 0 Then
                     Exit Sub
                 End If
             End If
@@ -296,14 +296,14 @@ Partial Public Class NTSXXVMAI
 
 
             'Setto il tag dell'immagine per:
-            myPic.Tag = "EMAIL:" & NTSCStr(oDtAppPicture.Rows(0)("em_id"))
+            myPic.Tag = "EMAIL:" & NTSCStr(dtEmailAllegata.Rows(0)("em_id"))
 
             'Gestisco gli eventi sull'immagine.
             AddHandler myPic.DoubleClick, AddressOf Allegato_DoubleClick
 
             myPic.Left = lDimAll
             pnAllegati.Controls.Add(lblApp)
-            lblApp.Text = NTSCStr(oDtAppPicture.Rows(0)("em_oggetto"))
+            lblApp.Text = NTSCStr(dtEmailAllegata.Rows(0)("em_oggetto"))
             If lblApp.Text = "" Then lblApp.Text = oApp.Tr(Me, 130554420233782807, "(Nessun oggetto)")
             lblApp.AutoSize = True
             If lDimAll + lblApp.Width + 20 > pnAllegati.Width Then
@@ -317,7 +317,7 @@ Partial Public Class NTSXXVMAI
             lblApp.Left = lDimAll + 20
             lblApp.Top = lAltAll + 4
 
-            lblApp.Tag = "EMAIL:" & NTSCStr(oDtAppPicture.Rows(0)("em_id"))
+            lblApp.Tag = "EMAIL:" & NTSCStr(dtEmailAllegata.Rows(0)("em_id"))
             AddHandler lblApp.DoubleClick, AddressOf Allegato_DoubleClick
 
             lDimAll += (lblApp.Width + 20)

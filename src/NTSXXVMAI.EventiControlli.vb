@@ -130,7 +130,7 @@ Partial Public Class NTSXXVMAI
                     edEm_numrata.NTSForzaVisZoom = False
 
                     Exit Sub
-                Case "@" '*Ordini
+                Case "@" '*Scadenze
                     If tlbMain.Visible Then
                         edEm_anno.Enabled = True
                         edEm_numord.Enabled = True
@@ -315,28 +315,28 @@ Partial Public Class NTSXXVMAI
     End Sub
 
     Public Overridable Sub cmdRiferimenti_Click(sender As Object, e As System.EventArgs) Handles cmdRiferimenti.Click
-        Dim Frm As FRMXXCOCO = Nothing
-        Dim Cl As New CLE__CLDP
+        Dim oFrm As FRMXXCOCO = Nothing
+        Dim oParam As New CLE__CLDP
         Dim strErrore As String
         Try
-            Frm = NTSNewFormModal("FRMXXCOCO")
+            oFrm = NTSNewFormModal("FRMXXCOCO")
             ' dPar1 carries the e-mail id to the references form.
-            Cl.dPar1 = lIdEmail
+            oParam.dPar1 = lIdEmail
             ' If Init fails the method exits, but the Finally block still disposes the form.
-            If Not Frm.Init(oMenu, Cl, strDitta, Nothing) Then Exit Sub
-            Frm.InitEntity(oCleVmai)
-            Frm.ShowDialog(Me)
+            If Not oFrm.Init(oMenu, oParam, strDitta, Nothing) Then Exit Sub
+            oFrm.InitEntity(oCleVmai)
+            oFrm.ShowDialog(Me)
             ' The tags are rebuilt only when the form reports a save.
-            If Frm.bSalvato Then
+            If oFrm.bSalvato Then
                 RicaricaFitt()
             End If
         Catch ex As Exception
             strErrore = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
-            If Not (Frm Is Nothing) Then
-                Frm.Dispose()
+            If Not (oFrm Is Nothing) Then
+                oFrm.Dispose()
             End If
-            Frm = Nothing
+            oFrm = Nothing
         End Try
     End Sub
 
@@ -426,38 +426,38 @@ Partial Public Class NTSXXVMAI
     ''' The lAltezza parameter hides the field of the same name. Inside this method it is the row
     ''' height used for wrapping.
     ''' </summary>
-    Public Overridable Function PosizionaFitt(ByVal strEmail As String, ByVal strDest As String, ByVal lAltezza As Integer, ByRef lDim As Integer, ByRef lAlt As Integer, ByVal strTipoDest As String, ByVal lCount As Integer) As Boolean
-        Dim lDest As New NTSLabel
+    Public Overridable Function PosizionaFitt(ByVal strEmail As String, ByVal strDest As String, ByVal lAltezza As Integer, ByRef lDim As Integer, ByRef lAlt As Integer, ByVal strTipoDest As String, ByVal lRiga As Integer) As Boolean
+        Dim lblDest As New NTSLabel
         Dim strErrore As String
         Try
             ' The label is added to the panel before AutoSize and Text are set, so its Width
             ' reflects the text when it is measured below.
-            pnFitt.Controls.Add(lDest)
-            lDest.AutoSize = True
+            pnFitt.Controls.Add(lblDest)
+            lblDest.AutoSize = True
             ' Any other strTipoDest leaves the label with its default text and look, but it is
             ' still placed and counted in the layout.
             Select Case strTipoDest
                 Case "I" 'Indirizzo
-                    lDest.Text = strDest & " "
-                    lDest.BorderStyle = BorderStyle.FixedSingle
-                    lDest.BackColor = Color.White
+                    lblDest.Text = strDest & " "
+                    lblDest.BorderStyle = BorderStyle.FixedSingle
+                    lblDest.BackColor = Color.White
                 Case "E" 'Email
-                    lDest.Text = strDest & " "
-                    lDest.BorderStyle = BorderStyle.FixedSingle
-                    lDest.BackColor = Color.PaleGreen
+                    lblDest.Text = strDest & " "
+                    lblDest.BorderStyle = BorderStyle.FixedSingle
+                    lblDest.BackColor = Color.PaleGreen
                 Case "X" 'Strani
-                    lDest.Text = strDest & ";"
-                    lDest.BorderStyle = BorderStyle.None
-                    lDest.BackColor = Color.Transparent
+                    lblDest.Text = strDest & ";"
+                    lblDest.BorderStyle = BorderStyle.None
+                    lblDest.BackColor = Color.Transparent
             End Select
-            ' The Tag holds the emd_riga passed in as lCount, so the click handler can tell which
+            ' The Tag holds the emd_riga passed in as lRiga, so the click handler can tell which
             ' recipient row was clicked.
-            lDest.Tag = lCount
+            lblDest.Tag = lRiga
             ' Wrap check, done before Left and Top are set. With pnFitt 300 wide, lDim 250 and a
             ' new 80-wide tag, 330 > 300, so the tag starts a new row at Left 0 with Top raised by
             ' 15, and lDim becomes 80. A tag wider than the panel still wraps even when it is the
             ' first one in the row.
-            If lDim + lDest.Width > pnFitt.Width Then
+            If lDim + lblDest.Width > pnFitt.Width Then
                 lDim = 0
                 ' pnFitt and pnInfoBus both grow by one row height at each wrap, so the recipient
                 ' tags stay visible.
@@ -465,10 +465,10 @@ Partial Public Class NTSXXVMAI
                 lAlt = lAlt + lAltezza
                 pnInfoBus.Height = pnInfoBus.Height + lAltezza
             End If
-            AddHandler lDest.MouseClick, AddressOf Riferimenti_MouseClick ' Identificare l'evento onclick
-            lDest.Left = lDim
-            lDest.Top = lAlt
-            lDim = lDim + lDest.Width
+            AddHandler lblDest.MouseClick, AddressOf Riferimenti_MouseClick ' Identificare l'evento onclick
+            lblDest.Left = lDim
+            lblDest.Top = lAlt
+            lDim = lDim + lblDest.Width
             Return True
         Catch ex As Exception
             strErrore = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -477,7 +477,7 @@ Partial Public Class NTSXXVMAI
 
 #End Region
 
-#Region "Stamp. Visualizza figura originale"
+#Region "Codifica"
 
     Public Overridable Sub tlbEncoding_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbEncoding.ItemClick
         Dim lPosFine As Integer

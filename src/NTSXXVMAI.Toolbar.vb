@@ -126,8 +126,8 @@ Partial Public Class NTSXXVMAI
 
     Public Overridable Sub tlbZoom_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles _
             tlbZoom.ItemClick
-        Dim GestDoc As FRMXXSEOF = Nothing
-        Dim GestPai As FRMXXSEDO = Nothing
+        Dim frmSEOF As FRMXXSEOF = Nothing
+        Dim frmSEDO As FRMXXSEDO = Nothing
         Dim frmSESC As FRMXXSESC = Nothing
         Dim oCliePatb As New CLE__PATB
         ' The pickers get their own parameters; the viewer's oCallParams is left untouched.
@@ -142,11 +142,11 @@ Partial Public Class NTSXXVMAI
 
                 Select Case cbEm_tipork.SelectedValue
                     Case "!"
-                        GestDoc = NTSNewFormModal("FRMXXSEOF")
+                        frmSEOF = NTSNewFormModal("FRMXXSEOF")
                         oCallParams = New CLE__CLDP
-                        GestDoc.Init(oMenu, oCallParams, NTSCStr(dsVmai.Tables("EMAILS").Rows(0)("codditt")), Nothing)
-                        GestDoc.InitEntity(oCleVmai)
-                        GestDoc.ShowDialog()
+                        frmSEOF.Init(oMenu, oCallParams, NTSCStr(dsVmai.Tables("EMAILS").Rows(0)("codditt")), Nothing)
+                        frmSEOF.InitEntity(oCleVmai)
+                        frmSEOF.ShowDialog()
                         ' bPar1 is set by the dialog only when a document was chosen. Otherwise
                         ' the fields keep their values.
                         If Not oCallParams.bPar1 Then Exit Sub
@@ -176,15 +176,15 @@ Partial Public Class NTSXXVMAI
                         edEm_serie.NTSTextDB = oCliePatb.strAlfpar
                         edEm_numord.NTSTextDB = oCliePatb.lNumpar.ToString
                     Case "#", "$", "H", "O", "Q", "R", "V", "X", "Y"
-                        GestPai = NTSNewFormModal("FRMXXSEDO")
+                        frmSEDO = NTSNewFormModal("FRMXXSEDO")
                         oCallParams = New CLE__CLDP
                         oCallParams.strPar1 = cbEm_tipork.SelectedValue.ToString
                         oCallParams.strPar2 = edEm_serie.Text
                         oCallParams.strPar3 =
                             NTSCStr(IIf(edEm_anno.Text = "0", Now.Year, edEm_anno.Text))
-                        GestPai.Init(oMenu, oCallParams, NTSCStr(dsVmai.Tables("EMAILS").Rows(0)("codditt")), Nothing)
-                        GestPai.InitEntity(oCleVmai)
-                        GestPai.ShowDialog()
+                        frmSEDO.Init(oMenu, oCallParams, NTSCStr(dsVmai.Tables("EMAILS").Rows(0)("codditt")), Nothing)
+                        frmSEDO.InitEntity(oCleVmai)
+                        frmSEDO.ShowDialog()
                         If Not oCallParams.bPar1 Then Exit Sub
                         edEm_anno.NTSTextDB =
                             NTSCStr(IIf(edEm_anno.Text = "0", Now.Year, edEm_anno.Text))
@@ -213,10 +213,10 @@ Partial Public Class NTSXXVMAI
             Dim strerr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
             ' Disposes whichever modal form was created, whether or not the dialog completed.
-            If Not GestDoc Is Nothing Then GestDoc.Dispose()
-            GestDoc = Nothing
-            If Not GestPai Is Nothing Then GestPai.Dispose()
-            GestPai = Nothing
+            If Not frmSEOF Is Nothing Then frmSEOF.Dispose()
+            frmSEOF = Nothing
+            If Not frmSEDO Is Nothing Then frmSEDO.Dispose()
+            frmSEDO = Nothing
             If Not frmSESC Is Nothing Then frmSESC.Dispose()
             frmSESC = Nothing
         End Try
