@@ -7,7 +7,6 @@ Partial Public Class FRMXXSESC
                 ByVal e As System.EventArgs) _
                 Handles MyBase.Load
 
-        Dim strLocalError As String = "Errore nell'evento Load della form"
         Dim strRis As String
 
         Try

@@ -16,7 +16,6 @@ Partial Public Class NTSXXVMAI
 
         Dim bSiAnteprima As Boolean
         Dim strAnteprimaLetta As String
-        Dim strRowState As String = ""
 
         bSiAnteprima = False
 

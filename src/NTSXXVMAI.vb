@@ -119,8 +119,6 @@ Partial Public Class NTSXXVMAI
                         ' With no rows in "EMAILS" there is nothing to clean up, and the
                         ' attachment folder is left in place.
                         If dsVmai.Tables("EMAILS").Rows.Count <> 0 Then
-                            Dim drTemp As DataRow
-                            drTemp = dsVmai.Tables("EMAILS").Rows(0)
                             ' The attachment folder is per message, under the application
                             ' directory in "allegati\" plus strCartellaID.
                             If IO.Directory.Exists(oApp.Dir & "\allegati\" & oCleVmai.strCartellaID) Then
@@ -134,7 +132,6 @@ Partial Public Class NTSXXVMAI
 
                                 End Try
                             End If
-                            drTemp = Nothing
                         End If
                     End If
                 End If

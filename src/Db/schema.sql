@@ -1,4 +1,4 @@
--- Database of the e-mail viewing module (SQLite): the tables its jobs read and write.
+-- Database of the e-mail viewing module (SQLite): the tables the module reads and writes.
 CREATE TABLE TABDITT (codditt TEXT PRIMARY KEY, dt_denom TEXT NOT NULL DEFAULT '');
 CREATE TABLE SETTINGS (prog TEXT NOT NULL, sezione TEXT NOT NULL, sottosez TEXT NOT NULL, chiave TEXT NOT NULL, valore TEXT,
   PRIMARY KEY (prog, sezione, sottosez, chiave));
