@@ -164,12 +164,12 @@ Partial Public Class NTSXXVMAI
             SpostaControlli(pnCcn.Top, 0 - lAltCcn)
             SpostaControlli(pnAllegati.Top + 3, 0 - lAltAll)
 
-            pnA.Height = 15
-            pnCc.Height = 15
-            pnCcn.Height = 15
+            pnA.Height = lAltezza
+            pnCc.Height = lAltezza
+            pnCcn.Height = lAltezza
             pnAllegati.Height = 20
             pnInfoBus.Height = 101
-            pnFitt.Height = 15
+            pnFitt.Height = lAltezza
             lAltA = 0
             lAltCc = 0
             lAltCcn = 0

@@ -402,8 +402,8 @@ Partial Public Class NTSXXVMAI
             pnFitt.Controls.Clear()
             ' The rows the previous tags added are taken off both panels, and lDim and lAlt start
             ' at zero, so placement restarts from the top-left corner of a one-row panel.
-            pnInfoBus.Height -= pnFitt.Height - 15
-            pnFitt.Height = 15
+            pnInfoBus.Height -= pnFitt.Height - lAltezza
+            pnFitt.Height = lAltezza
             For nIndice = 0 To dsVmai.Tables("EMAILDES").Rows.Count - 1
                 drEmailDes = dsVmai.Tables("EMAILDES").Rows(nIndice)
                 ' Only rows with emd_tipodes "B" produce a tag. All other recipient rows are
@@ -411,9 +411,9 @@ Partial Public Class NTSXXVMAI
                 If NTSCStr(drEmailDes.Item("emd_tipodes")) = "B" Then  'caso di indirizzo anagrafica
                     str = ""
                     oCleVmai.DescrizioneIndEmail(NTSCInt(drEmailDes.Item("emd_contodest")), NTSCInt(drEmailDes.Item("emd_leaddest")), NTSCInt(drEmailDes.Item("emd_ogprogr")), NTSCStr(drEmailDes.Item("emd_opdest")), str)
-                    ' The row height is 15. The email argument is passed empty, and PosizionaFitt
+                    ' The row height is lAltezza. The email argument is passed empty, and PosizionaFitt
                     ' does not read it.
-                    PosizionaFitt("", str, 15, lDim, lAlt, NTSCStr(drEmailDes.Item("emd_tipodest")), NTSCInt(drEmailDes.Item("emd_riga")))
+                    PosizionaFitt("", str, lAltezza, lDim, lAlt, NTSCStr(drEmailDes.Item("emd_tipodest")), NTSCInt(drEmailDes.Item("emd_riga")))
                 End If
             Next nIndice
             Return True
