@@ -332,7 +332,7 @@ Public Class FRMXXCOCO : Inherits FRM__CHIL
                 SetFastZoom(Me.edXx_organig.Text, ppar)
                 ' Seeded with the current code, so an unchanged value after the zoom means nothing
                 ' new was picked.
-                NTSZOOM.strIn = NTSCStr(Me.edXx_organig.Text)
+                NTSZOOM.strIn = Me.edXx_organig.Text
                 If cbXx_tipo.SelectedValue = "E" Then
                     If bModCrm Then
                         ' "A" filters by lead and account, "C" by account only, "O" (internal)

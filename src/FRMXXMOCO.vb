@@ -385,7 +385,7 @@ Public Class FRMXXMOCO
             ' other type uses "O" with no lead or account.
             If edXx_organig.Focused Then
                 SetFastZoom(edXx_organig.Text, zmPar)
-                NTSZOOM.strIn = NTSCStr(edXx_organig.Text)
+                NTSZOOM.strIn = edXx_organig.Text
                 If cbXx_tipo.SelectedValue = "E" Then
                     If bModCrm Then
                         zmPar.strTipo = "A"

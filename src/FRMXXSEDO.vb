@@ -69,7 +69,7 @@ Public Class FRMXXSEDO
             If NTSCInt(oPar.strPar3) = 0 Then
                 edAnno.Text = Now.Year.ToString
             Else
-                edAnno.Text = NTSCStr(oPar.strPar3)
+                edAnno.Text = oPar.strPar3
             End If
             ' Il chiamante tiene l'anno che passa: la ricerca resta su quello.
             edAnno.Enabled = False
